@@ -39,3 +39,22 @@ Public Class MyServerTimerCallBack
     End Sub
 
 End Class
+
+
+''' <summary>
+''' Turns the server's answers to settings and master file requests into events, raised on the
+''' thread that made the call.
+''' </summary>
+Public Class MyXDSCallBack
+    Implements TELTANORSystem.TELTANORNetBase.IXDSCallBack
+
+    Public Event DoneGettingSettings(ByVal sender As Object, ByVal settingsEntry() As TELTANORSystem.TELTANORNetBase.QSSXDSProxy.SettingsEntryNET)
+    Public Event DoneGettingMF(ByVal sender As Object)
+
+    Public Sub SettingsReceived(ByVal sender As Object, ByVal settingsEntry() As TELTANORSystem.TELTANORNetBase.QSSXDSProxy.SettingsEntryNET) Implements TELTANORSystem.TELTANORNetBase.IXDSCallBack.SettingsReceived
+        RaiseEvent DoneGettingSettings(sender, settingsEntry)
+    End Sub
+    Public Sub MasterfilesReceived(ByVal sender As Object) Implements TELTANORSystem.TELTANORNetBase.IXDSCallBack.MasterfilesReceived
+        RaiseEvent DoneGettingMF(sender)
+    End Sub
+End Class

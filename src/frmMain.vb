@@ -1887,7 +1887,7 @@ tsbClearSelection.EnabledChanged, tsbGridOutput.EnabledChanged
                 End If
             End If
 
-            For Each TN As TreeNode In n.Nodes
+            For Each tn In n.Nodes
                 LN = TryCast(TN, LinkNode)
                 If LN IsNot Nothing Then
                     If Trim(LN.MasterFileID) = Trim(mfid) Then

@@ -52,7 +52,7 @@ Public Module modGlobal
 #End Region
 
 
-    Public __HELPSURV_RAW() As String
+    Public __HELPSURV_RAW() As String = New String(0) {}
     Public __HELPSURV_DESC_RAW() As String
 
     Public __SettingsReceived As Boolean = False

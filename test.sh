@@ -1,0 +1,16 @@
+#!/usr/bin/env bash
+# Builds everything and runs the tests (under xvfb-run where there is no display); the last
+# line is "N passed, N failed".
+set -e
+cd "$(dirname "$0")"
+export MONO_IOMAP=all
+rm -rf tests/ZalnoNia.Tests/TestResults
+dotnet build src/ZalnoNia.vbproj -v q -nologo
+run=(dotnet test tests/ZalnoNia.Tests/ZalnoNia.Tests.vbproj -v q -nologo --logger "trx;LogFileName=results.trx")
+if [ -n "$DISPLAY" ]; then "${run[@]}" || true; else xvfb-run -a -s "-screen 0 1280x1024x24" "${run[@]}" || true; fi
+trx=tests/ZalnoNia.Tests/TestResults/results.trx
+[ -f "$trx" ] || { echo "0 passed, 1 failed"; exit 1; }
+passed=$(grep -o 'passed="[0-9]*"' "$trx" | head -1 | tr -dc 0-9)
+failed=$(grep -o 'failed="[0-9]*"' "$trx" | head -1 | tr -dc 0-9)
+echo "$passed passed, $failed failed"
+[ "$failed" = 0 ] && [ "$passed" -gt 0 ]

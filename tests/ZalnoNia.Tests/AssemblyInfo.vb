@@ -1,0 +1,2 @@
+' Mono's WinForms crashes now and then when forms are made in parallel.
+<Assembly: Xunit.CollectionBehavior(DisableTestParallelization:=True)>
