@@ -1,4 +1,17 @@
+<Collection("program")>
 Public Class UsersecRulesTests
+    Implements IDisposable
+
+    ' The running program's rules, put back after each test.
+    Private ReadOnly _ProgramRules As New Dictionary(Of String, String)(_SecuritySettings)
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        _SecuritySettings.Clear()
+        For Each rule As KeyValuePair(Of String, String) In _ProgramRules
+            _SecuritySettings.Add(rule.Key, rule.Value)
+        Next
+    End Sub
+
     Private Sub SetRules(ParamArray rules() As String)
         _SecuritySettings.Clear()
         For i As Integer = 0 To rules.Length - 1 Step 2

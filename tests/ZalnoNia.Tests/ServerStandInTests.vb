@@ -1,0 +1,66 @@
+<Collection("program")>
+Public Class ServerStandInTests
+    Private ReadOnly Program As RunningProgram
+
+    Public Sub New(ByVal program As RunningProgram)
+        Me.Program = program
+    End Sub
+
+    <Fact>
+    Public Sub StartReceivesSettingsUsersecRulesAndCustomerRecords()
+        Assert.True(__SettingsReceived)
+        Assert.Equal("secret1 N", _SecuritySettings("HLPHSD01").TrimEnd)
+        Assert.True(Enumerable.Range(0, _HELPDOCS.Count).Any(Function(i) _HELPDOCS.Docs(i).MY_ID = "custsec"))
+        Assert.True(TestRoot.WaitFor(Function() Program.Root.Log.Contains("EntryPoint - before app run")))
+    End Sub
+
+    <Fact>
+    Public Sub UsersecRequestShowsTheSessionUsersecsWithSettingsAndOrigin()
+        TELTANORClass.HelpAddRequest("usersec", "", "", "")
+        Assert.True(TestRoot.WaitFor(Function() Program.OnUI(Function() _mainForm.Visible AndAlso _mainForm.CtrlUsersecSearch IsNot Nothing AndAlso _mainForm.CtrlUsersecSearch.Visible)))
+        Dim rows = Program.OnUI(Function() _mainForm.CtrlUsersecSearch.dgvUserSec.Rows.Cast(Of DataGridViewRow).Select(
+            Function(r) r.Cells("colUsersecID").Value.ToString.Trim & "|" & r.Cells("colUsersec").Value.ToString.TrimEnd("^"c) & "|" & r.Cells("colUsersecOrigin").Value.ToString).ToList)
+        Assert.Contains("APPRINT|LASER1^^2|DISTRICT:0042", rows)
+        Assert.Contains("APAUTO|Y^^N^^Y^^30|$GLOBAL", rows)
+    End Sub
+
+    <Fact>
+    Public Sub ShowmainRequestShowsTheWindowWithTheDocuments()
+        TELTANORClass.HelpAddRequest("showmain", "", "", "")
+        Assert.True(TestRoot.WaitFor(Function() Program.OnUI(Function() _mainForm.Visible AndAlso _mainForm.CtrlQSSNETSearch IsNot Nothing AndAlso _mainForm.CtrlQSSNETSearch.Visible)))
+    End Sub
+
+    <Fact>
+    Public Sub SettingsSavedAtClosingAreAppliedAtTheNextStart()
+        Program.OnUI(Function()
+                         _mainForm.Size = New Size(1001, 702)
+                         _mainForm.Close()
+                         _mainForm.Size = New Size(950, 660)
+                         Return True
+                     End Function)
+        ' the next start: the settings are fetched, and the main form applies them when it loads
+        TELTANORStartup.GetSettings(TELTANORClass.UserName, "QSYS", "ZalnoNia", "GENERAL", Nothing, False, False)
+        Assert.Equal(New Size(1001, 702), Program.OnUI(Function()
+                                                           _mainForm.ApplySettings()
+                                                           Return _mainForm.Size
+                                                       End Function))
+    End Sub
+
+    <Fact>
+    Public Sub ClientServerStatusShowsTheSessionAndStatusLines()
+        Dim statusItem As ToolStripMenuItem = Program.OnUI(Function() _mainForm.tsmShowStatus)
+        Program.OnUI(Function() _mainForm.BeginInvoke(New Action(Sub() statusItem.PerformClick())))
+        Dim status As Form = Nothing
+        Assert.True(TestRoot.WaitFor(Function() Program.OnUI(Function()
+                                                                 status = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Text = "ZalnoNia Client-Server Status")
+                                                                 Return status IsNot Nothing
+                                                             End Function)))
+        Dim text As String = Program.OnUI(Function() status.Controls(0).Text)
+        Program.OnUI(Function()
+                         status.Close()
+                         Return True
+                     End Function)
+        Assert.Contains("Server: localhost", text)
+        Assert.Contains("CreateNewVideoandDocumentsFile - Done", text)
+    End Sub
+End Class
