@@ -20,6 +20,32 @@ Public Class RunningProgram
         Return CType(_mainForm.Invoke(f), T)
     End Function
 
+    ''' <summary>Posts a help request as the suite's programs do, and waits until the window shows it.</summary>
+    Public Sub Request(ByVal command As String, ByVal document As String, ByVal key As String, ByVal shown As Func(Of Boolean))
+        TELTANORSystem.TELTANORNetBase.TELTANORClass.HelpAddRequest(command, document, key, "")
+        If Not TestRoot.WaitFor(Function() OnUI(Function() _mainForm.Visible AndAlso shown())) Then Throw New TimeoutException(command)
+    End Sub
+
+    ''' <summary>Clicks the tree node with that text, as a user does.</summary>
+    Public Sub ClickTreeNode(ByVal text As String)
+        Dim where As Point = OnUI(Function()
+                                      Dim node As TreeNode = _mainForm.treeAP.Nodes.Find(text, True)(0)
+                                      Return _mainForm.treeAP.PointToScreen(New Point(node.Bounds.Left + 5, node.Bounds.Top + node.Bounds.Height \ 2))
+                                  End Function)
+        Xdotool("mousemove " & where.X & " " & where.Y & " click 1")
+    End Sub
+
+    Public Shared Sub Xdotool(ByVal arguments As String)
+        Using run As Process = Process.Start(New ProcessStartInfo("xdotool", arguments) With {.UseShellExecute = False})
+            run.WaitForExit()
+        End Using
+    End Sub
+
+    ''' <summary>The text of one column of a grid's rows.</summary>
+    Public Function Column(ByVal grid As Func(Of DataGridView), ByVal columnName As String) As List(Of String)
+        Return OnUI(Function() grid().Rows.Cast(Of DataGridViewRow).Select(Function(r) Convert.ToString(r.Cells(columnName).Value).Trim).ToList)
+    End Function
+
     Public Sub Dispose() Implements IDisposable.Dispose
         Root.Dispose()
     End Sub

@@ -16,8 +16,7 @@ Public Class ServerStandInTests
 
     <Fact>
     Public Sub UsersecRequestShowsTheSessionUsersecsWithSettingsAndOrigin()
-        TELTANORClass.HelpAddRequest("usersec", "", "", "")
-        Assert.True(TestRoot.WaitFor(Function() Program.OnUI(Function() _mainForm.Visible AndAlso _mainForm.CtrlUsersecSearch IsNot Nothing AndAlso _mainForm.CtrlUsersecSearch.Visible)))
+        Program.Request("usersec", "", "", Function() _mainForm.CtrlUsersecSearch IsNot Nothing AndAlso _mainForm.CtrlUsersecSearch.Visible)
         Dim rows = Program.OnUI(Function() _mainForm.CtrlUsersecSearch.dgvUserSec.Rows.Cast(Of DataGridViewRow).Select(
             Function(r) r.Cells("colUsersecID").Value.ToString.Trim & "|" & r.Cells("colUsersec").Value.ToString.TrimEnd("^"c) & "|" & r.Cells("colUsersecOrigin").Value.ToString).ToList)
         Assert.Contains("APPRINT|LASER1^^2|DISTRICT:0042", rows)
@@ -26,21 +25,23 @@ Public Class ServerStandInTests
 
     <Fact>
     Public Sub ShowmainRequestShowsTheWindowWithTheDocuments()
-        TELTANORClass.HelpAddRequest("showmain", "", "", "")
-        Assert.True(TestRoot.WaitFor(Function() Program.OnUI(Function() _mainForm.Visible AndAlso _mainForm.CtrlQSSNETSearch IsNot Nothing AndAlso _mainForm.CtrlQSSNETSearch.Visible)))
+        Program.Request("showmain", "", "", Function() _mainForm.CtrlQSSNETSearch IsNot Nothing AndAlso _mainForm.CtrlQSSNETSearch.Visible)
     End Sub
 
     <Fact>
     Public Sub SettingsSavedAtClosingAreAppliedAtTheNextStart()
+        Program.Request("showmain", "", "", Function() True)
         Program.OnUI(Function()
                          _mainForm.Size = New Size(1001, 702)
                          _mainForm.Close()
-                         _mainForm.Size = New Size(950, 660)
                          Return True
                      End Function)
+        Dim settings As String = Path.Combine(Program.Root.Path, "xds", "settings_jdoe_zalnonia.txt")
+        Assert.True(TestRoot.WaitFor(Function() File.ReadAllText(settings).Contains("GENERAL|frmmain-height|702")))
         ' the next start: the settings are fetched, and the main form applies them when it loads
         TELTANORStartup.GetSettings(TELTANORClass.UserName, "QSYS", "ZalnoNia", "GENERAL", Nothing, False, False)
         Assert.Equal(New Size(1001, 702), Program.OnUI(Function()
+                                                           _mainForm.Size = New Size(950, 660)
                                                            _mainForm.ApplySettings()
                                                            Return _mainForm.Size
                                                        End Function))

@@ -1,0 +1,67 @@
+''' <summary>The sample catalogue, loaded by the running program, as each panel shows it.</summary>
+<Collection("program")>
+Public Class CatalogueTests
+    Private ReadOnly Program As RunningProgram
+
+    Public Sub New(ByVal program As RunningProgram)
+        Me.Program = program
+    End Sub
+
+    <Fact>
+    Public Sub DocumentSearchListsWhatTheRulesAndTheAccessLevelAllow()
+        Program.Request("showmain", "", "", Function() _mainForm.CtrlQSSNETSearch IsNot Nothing AndAlso _mainForm.CtrlQSSNETSearch.Visible)
+        TestRoot.WaitFor(Function() Program.Column(Function() _mainForm.CtrlQSSNETSearch.grdSearchResults, "colHelpName").Count > 0)
+        Dim names = Program.Column(Function() _mainForm.CtrlQSSNETSearch.grdSearchResults, "colHelpName")
+        Dim access = Program.Column(Function() _mainForm.CtrlQSSNETSearch.grdSearchResults, "colHelpAccess")
+        ' payroll is hidden by the HSD rule, techref is technical
+        Assert.Equal({"admin", "mtus", "userguide"}, names.OrderBy(Function(n) n))
+        ' admin needs level 7, above the catalogue's access level 5
+        Assert.Equal("No", access(names.IndexOf("admin")))
+        Assert.Equal("Yes", access(names.IndexOf("userguide")))
+        ' only programs linked to a document are offered
+        Assert.Equal({"Accounts Payable", "General Ledger"}, Program.OnUI(Function() _mainForm.CtrlQSSNETSearch.lstSearchPrograms.Items.Cast(Of String).OrderBy(Function(p) p).ToArray))
+    End Sub
+
+    <Fact>
+    Public Sub KeySearchListsTheTagsOfTheChosenTypes()
+        Program.Request("showmain", "", "", Function() True)
+        Program.ClickTreeNode("Key Search")
+        Assert.True(TestRoot.WaitFor(Function() Program.OnUI(Function() _mainForm.CtrlKeySearch IsNot Nothing AndAlso _mainForm.CtrlKeySearch.Visible)))
+        TestRoot.WaitFor(Function() Program.Column(Function() _mainForm.CtrlKeySearch.grdKeySearchResults, "colKey").Count > 0)
+        ' modules/tasks and report examples are chosen at first; techref's report is technical
+        Assert.Equal({"M0101.mt.apentry", "M0103.rx.checkrun"}, Program.Column(Function() _mainForm.CtrlKeySearch.grdKeySearchResults, "colKeyNamedDestination").OrderBy(Function(k) k))
+    End Sub
+
+    <Fact>
+    Public Sub VideoSearchListsTheVideosWithTheirTimeIndexes()
+        Program.Request("video", "", "", Function() _mainForm.CtrlVideoSearch IsNot Nothing AndAlso _mainForm.CtrlVideoSearch.Visible)
+        TestRoot.WaitFor(Function() Program.Column(Function() _mainForm.CtrlVideoSearch.grdVideoSearchResults, "colVideoID").Count > 0)
+        Dim ids = Program.Column(Function() _mainForm.CtrlVideoSearch.grdVideoSearchResults, "colVideoID")
+        Dim indexes = Program.Column(Function() _mainForm.CtrlVideoSearch.grdVideoSearchResults, "colVideoTimeIndex")
+        ' payvid is hidden by the HSV rule
+        Assert.Equal({"intro", "tipfav"}, ids.OrderBy(Function(i) i))
+        Assert.Equal("Yes (3)", indexes(ids.IndexOf("intro")))
+        Assert.Equal("Yes (2)", indexes(ids.IndexOf("tipfav")))
+    End Sub
+
+    <Fact>
+    Public Sub UsersecPanelDescribesTheSessionUsersecsThatTheRulesAllow()
+        Program.Request("usersec", "", "", Function() _mainForm.CtrlUsersecSearch IsNot Nothing AndAlso _mainForm.CtrlUsersecSearch.Visible)
+        Dim ids = Program.Column(Function() _mainForm.CtrlUsersecSearch.dgvUserSec, "colUsersecID")
+        Dim descriptions = Program.Column(Function() _mainForm.CtrlUsersecSearch.dgvUserSec, "colUsersecDesc")
+        ' the customer's own record and program link, from HELPCUST
+        Assert.Equal("District AP approvals", descriptions(ids.IndexOf("CUSTSEC")))
+        ' option b adds the program link's text to the usersec's description
+        Assert.Equal("Automatic posting of payables Program: AP entry", descriptions(ids.IndexOf("APAUTO")))
+        ' and option o keeps the usersec's own
+        Assert.Equal("Printer for payables checks", descriptions(ids.IndexOf("APPRINT")))
+        ' the HSU rule hides usrhide's description
+        Assert.Equal("", descriptions(ids.IndexOf("USRHIDE")))
+    End Sub
+
+    <Fact>
+    Public Sub AnnouncementsListTheActiveSurvey()
+        Program.Request("showsurv", "", "", Function() _mainForm.CtrlAnnounceSearch IsNot Nothing AndAlso _mainForm.CtrlAnnounceSearch.Visible)
+        Assert.Equal({"zalnoniasurv01"}, Program.Column(Function() _mainForm.CtrlAnnounceSearch.grdAnnounce, "colAnnounceHelpName"))
+    End Sub
+End Class
