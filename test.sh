@@ -3,9 +3,12 @@
 # line is "N passed, N failed".
 set -e
 cd "$(dirname "$0")"
-export MONO_IOMAP=all
+export MONO_IOMAP=all PATH="$HOME/.local/share/zalnonia-hostapps/bin:$PATH"
 rm -rf tests/ZalnoNia.Tests/TestResults
-dotnet build src/ZalnoNia.vbproj -v q -nologo
+for project in src/ZalnoNia.vbproj stubs/docserver/DocServer.vbproj stubs/hostapps/HostApps.vbproj; do
+  dotnet build $project -v q -nologo
+done
+./setup.sh
 run=(dotnet test tests/ZalnoNia.Tests/ZalnoNia.Tests.vbproj -v q -nologo --logger "trx;LogFileName=results.trx")
 if [ -n "$DISPLAY" ]; then "${run[@]}" || true; else xvfb-run -a -s "-screen 0 1280x1024x24" "${run[@]}" || true; fi
 trx=tests/ZalnoNia.Tests/TestResults/results.trx

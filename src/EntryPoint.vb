@@ -121,6 +121,7 @@ Module EntryPoint
         While __SettingsReceived = False
             System.Windows.Forms.Application.DoEvents()
         End While
+        _DefaultDocumentURL = QSSXDSProxy.SettingValue("GENERAL", "DocumentURL".ToLower, _DefaultDocumentURL)
 
         GetUsersecSecurity()
 
