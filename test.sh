@@ -10,7 +10,10 @@ for project in src/ZalnoNia.vbproj stubs/docserver/DocServer.vbproj stubs/hostap
 done
 ./setup.sh
 run=(dotnet test tests/ZalnoNia.Tests/ZalnoNia.Tests.vbproj -v q -nologo --logger "trx;LogFileName=results.trx")
+# the tests' documentation server (port 8444) outlives a test host that is stopped
+pkill -f "DocServer.exe 8444" || true
 if [ -n "$DISPLAY" ]; then "${run[@]}" || true; else xvfb-run -a -s "-screen 0 1280x1024x24" "${run[@]}" || true; fi
+pkill -f "DocServer.exe 8444" || true
 trx=tests/ZalnoNia.Tests/TestResults/results.trx
 [ -f "$trx" ] || { echo "0 passed, 1 failed"; exit 1; }
 passed=$(grep -o 'passed="[0-9]*"' "$trx" | head -1 | tr -dc 0-9)

@@ -13,7 +13,7 @@ Friend Class ProgramProcess
         Run = Process.Start(start)
     End Sub
 
-    ''' <summary>Waits for a visible window with that title and presses keys in it (xdotool's names).</summary>
+    ''' <summary>Waits for a visible window whose title matches (a regular expression) and presses keys in it (xdotool's names).</summary>
     Public Shared Function Answer(ByVal title As String, ByVal keys As String) As Boolean
         Using search As Process = Process.Start(New ProcessStartInfo("xdotool", "search --sync --onlyvisible --name """ & title & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
             If Not search.WaitForExit(30000) Then
@@ -21,10 +21,21 @@ Friend Class ProgramProcess
                 Return False
             End If
             Dim window As String = search.StandardOutput.ReadLine
-            RunningProgram.Xdotool("windowactivate --sync " & window)
-            RunningProgram.Xdotool("key --window " & window & " " & keys)
+            RunningProgram.Xdotool("mousemove 0 0")
+            RunningProgram.Xdotool("windowfocus --sync " & window)
+            RunningProgram.Xdotool("key --delay 200 " & keys)
         End Using
         Return True
+    End Function
+
+    ''' <summary>Posts a help request to this program's server queue, as the README shows.</summary>
+    Public Sub Request(ByVal request As String)
+        File.AppendAllText(IO.Path.Combine(Root.Path, "xds", "helprequests.txt"), request & vbLf)
+    End Sub
+
+    ''' <summary>Presses keys in the main window once it shows the document search.</summary>
+    Public Function KeysInMainWindow(ByVal keys As String) As Boolean
+        Return Answer("^All Documents .*TELTANOR/OASIS", keys)
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose

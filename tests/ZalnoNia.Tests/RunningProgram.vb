@@ -8,6 +8,7 @@ Public Class RunningProgram
     Friend ReadOnly Root As New TestRoot(catalogue:=True)
 
     Public Sub New()
+        DocServer.EnsureRunning()
         Environment.SetEnvironmentVariable("TELTANOR_DATAROOT", Root.Path)
         Dim main As New Threading.Thread(Sub() EntryPoint.main(New String() {})) With {.IsBackground = True}
         main.SetApartmentState(Threading.ApartmentState.STA)
@@ -23,7 +24,13 @@ Public Class RunningProgram
     ''' <summary>Posts a help request as the suite's programs do, and waits until the window shows it.</summary>
     Public Sub Request(ByVal command As String, ByVal document As String, ByVal key As String, ByVal shown As Func(Of Boolean))
         TELTANORSystem.TELTANORNetBase.TELTANORClass.HelpAddRequest(command, document, key, "")
-        If Not TestRoot.WaitFor(Function() OnUI(Function() _mainForm.Visible AndAlso shown())) Then Throw New TimeoutException(command)
+        ' the request pumps messages while it shows the window, so it is given time to end
+        If TestRoot.WaitFor(Function() OnUI(Function() _mainForm.Visible AndAlso shown())) Then
+            Threading.Thread.Sleep(2000)
+        Else
+            ' the open windows tell what stopped the request
+            Throw New TimeoutException(command & ": " & String.Join(", ", OnUI(Function() Application.OpenForms.Cast(Of Form).Where(Function(f) f.Visible).Select(Function(f) f.Text).ToArray)))
+        End If
     End Sub
 
     ''' <summary>Clicks the tree node with that text, as a user does.</summary>

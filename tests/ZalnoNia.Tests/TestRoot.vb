@@ -5,13 +5,11 @@ Friend Class TestRoot
     Public ReadOnly Path As String = IO.Path.Combine(IO.Path.GetTempPath(), "zntest" & Guid.NewGuid.ToString("N").Substring(0, 8))
 
     ''' <param name="catalogue">lay the sample catalogue in docs, dated now, so nothing is downloaded</param>
-    Public Sub New(ByVal catalogue As Boolean)
-        For Each folder As String In {"docs", "updates", "log", "video", "xds", "qccuser"}
-            Directory.CreateDirectory(IO.Path.Combine(Path, folder))
-        Next
-        Process.Start(New ProcessStartInfo("ln", "-s docs Docs") With {.WorkingDirectory = Path, .UseShellExecute = False}).WaitForExit()
-        Process.Start(New ProcessStartInfo("ln", "-s updates Updates") With {.WorkingDirectory = Path, .UseShellExecute = False}).WaitForExit()
-        File.WriteAllText(IO.Path.Combine(Path, "log", "LOGGINGON.txt"), "")
+    Public Sub New(ByVal catalogue As Boolean, Optional ByVal documentServerPort As Integer = DocServer.Port)
+        Dim setup As New ProcessStartInfo("bash", IO.Path.Combine(Repository, "setup.sh")) With {.UseShellExecute = False}
+        setup.EnvironmentVariables("TELTANOR_DATAROOT") = Path
+        Process.Start(setup).WaitForExit()
+        File.WriteAllText(IO.Path.Combine(Path, "xds", "settings_jdoe_zalnonia.txt"), "GENERAL|documenturl|localhost:" & documentServerPort & "/release/gold/docs/" & vbLf)
         ' the sample's active survey is marked taken, so no announcement question blocks a run
         File.WriteAllText(IO.Path.Combine(Path, "updates", "zalnoniasurv01"), "Done")
         If catalogue Then
@@ -26,7 +24,17 @@ Friend Class TestRoot
 
     Public Shared ReadOnly Property Content As String
         Get
-            Return IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "content")
+            Return IO.Path.Combine(Repository, "stubs", "docserver", "content")
+        End Get
+    End Property
+
+    Public Shared ReadOnly Property Repository As String
+        Get
+            Dim folder As String = AppDomain.CurrentDomain.BaseDirectory
+            Do Until File.Exists(IO.Path.Combine(folder, "setup.sh"))
+                folder = IO.Path.GetDirectoryName(folder.TrimEnd("/"c))
+            Loop
+            Return folder
         End Get
     End Property
 

@@ -1,0 +1,89 @@
+''' <summary>The catalogue and the documents, fetched from the documentation server stand-in.</summary>
+<Collection("program")>
+Public Class DocumentDownloadTests
+    Private ReadOnly Program As RunningProgram
+
+    Public Sub New(ByVal program As RunningProgram)
+        Me.Program = program
+    End Sub
+
+    <Fact>
+    Public Sub AnOpenedDocumentIsDownloadedOnceAndAgainWhenItChanged()
+        Dim viewerLog As String = Path.Combine(Program.Root.Path, "log", "hostapps.log")
+        Dim opened As Func(Of Integer) = Function() If(File.Exists(viewerLog), File.ReadAllLines(viewerLog).Count(Function(l) l.Contains("filefrom=mtus.pdf")), 0)
+        Dim local As String = Path.Combine(Program.Root.Path, "docs", "mtus.pdf")
+        Dim served As String = File.ReadAllText(Path.Combine(TestRoot.Content, "mtus_manual.pdf"))
+        Dim fetched As Integer = DocServer.Count("mtus_manual.pdf.qzip")
+
+        TELTANORClass.HelpAddRequest("open", "mtus", "apauto", "")
+        Assert.True(TestRoot.WaitFor(Function() opened() = 1))
+        Assert.EndsWith("filefrom=mtus.pdf;filefromtype=M0001.us.apauto", File.ReadAllLines(viewerLog).Last)
+        Assert.Equal(served, File.ReadAllText(local))
+        Assert.Equal(fetched + 1, DocServer.Count("mtus_manual.pdf.qzip"))
+
+        TELTANORClass.HelpAddRequest("open", "mtus", "", "")
+        Assert.True(TestRoot.WaitFor(Function() opened() = 2))
+        Assert.Equal(fetched + 1, DocServer.Count("mtus_manual.pdf.qzip"))
+
+        File.WriteAllText(local, "changed")
+        TELTANORClass.HelpAddRequest("open", "mtus", "", "")
+        Assert.True(TestRoot.WaitFor(Function() opened() = 3))
+        Assert.Equal(fetched + 2, DocServer.Count("mtus_manual.pdf.qzip"))
+        Assert.Equal(served, File.ReadAllText(local))
+    End Sub
+End Class
+
+''' <summary>Starts against the documentation server, up or down, in a process of their own.</summary>
+Public Class CatalogueDownloadTests
+    <Fact>
+    Public Sub TheStartDownloadsTheFiveCatalogueFilesAndLoadsThem()
+        DocServer.EnsureRunning()
+        Using zalnonia As New ProgramProcess(New TestRoot(catalogue:=False))
+            Assert.True(TestRoot.WaitFor(Function() zalnonia.Root.Log.Contains("EntryPoint - show mainform")), zalnonia.Root.Log)
+            For Each name As String In {"checksums.txt", "helpptag.txt", "helpqss.txt", "helpmd.txt", "helpdate.txt"}
+                Assert.True(File.Exists(Path.Combine(zalnonia.Root.Path, "docs", name)), name)
+            Next
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub WithTheServerDownOnlyDownloadedDocumentsAreListed()
+        Dim root As New TestRoot(catalogue:=True, documentServerPort:=8445)
+        For Each file As String In Directory.GetFiles(Path.Combine(root.Path, "docs"))
+            IO.File.SetLastWriteTime(file, Now.AddDays(-2))
+        Next
+        IO.File.Copy(Path.Combine(TestRoot.Content, "user_guide_v2.pdf"), Path.Combine(root.Path, "docs", "userguide.pdf"))
+        Using zalnonia As New ProgramProcess(root)
+            Assert.True(ProgramProcess.Answer("Only Location Documents available", "Return"))
+            zalnonia.Request("helpcmd|showmain")
+            Assert.True(zalnonia.KeysInMainWindow("shift+F11"))
+            Assert.True(ProgramProcess.Answer("^Grid Output$", "Return"))
+            Dim output As String = Directory.GetFiles(Path.Combine(root.Path, "qccuser"), "*.csv", SearchOption.AllDirectories).Single
+            Assert.Equal(2, File.ReadAllLines(output).Length)
+            Assert.Contains("User Guide", File.ReadAllLines(output)(1))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub WithTheServerDownAndNothingOnDiskARequestSaysHelpIsDisabled()
+        Using zalnonia As New ProgramProcess(New TestRoot(catalogue:=False, documentServerPort:=8445))
+            Assert.True(TestRoot.WaitFor(Function() zalnonia.Root.Log.Contains("help NOT good to go")))
+            zalnonia.Request("helpcmd|showmain")
+            Assert.True(ProgramProcess.Answer("Help System Disabled", "Return"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DownloadAllDocumentsFetchesEveryDocument()
+        DocServer.EnsureRunning()
+        Dim root As New TestRoot(catalogue:=True)
+        File.WriteAllText(Path.Combine(root.Path, "xds", "session.txt"), "UserName|jdoe" & vbLf & "CID|qs" & vbLf)
+        Using zalnonia As New ProgramProcess(root)
+            zalnonia.Request("helpcmd|showmain")
+            Assert.True(zalnonia.KeysInMainWindow("alt+o Down Down Down Return"), "menu")
+            Assert.True(ProgramProcess.Answer("^Download Documents$", "Return"), "question")
+            Assert.True(TestRoot.WaitFor(Function() Directory.GetFiles(Path.Combine(root.Path, "docs"), "*.pdf").Length = 5), String.Join(" ", Directory.GetFiles(Path.Combine(root.Path, "docs"))))
+            Assert.True(ProgramProcess.Answer("^Download Documents$", "Return"))
+        End Using
+    End Sub
+End Class
