@@ -175,7 +175,7 @@ Namespace TELTANORNetBase
 
     Public NotInheritable Class TELTANORClass
         Private Shared _Session As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
-        Private Shared _MainForm As Form
+        Friend Shared _MainForm As Form
 
         Friend Shared Sub LoadSession()
             _Session = ReadPairs("session")

@@ -67,7 +67,7 @@ Namespace TELTANORNetBase
                 theForm.DrawToBitmap(picture, New Rectangle(0, 0, theForm.Width, theForm.Height))
                 picture.Save(fileName, Imaging.ImageFormat.Png)
             End Using
-            MessageBox.Show("The screen was printed to " & fileName, "Print Screen", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            GUI.GlobalDialogs.MessageBox.Show("The screen was printed to " & fileName, "Print Screen", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Sub
     End Class
 
@@ -80,7 +80,7 @@ Namespace TELTANORNetBase
         Public Shared Sub LogException(ByVal ex As Exception, ByVal showMessage As Boolean)
             Directory.CreateDirectory(Path.Combine(TELTANORPathDataRoot, "log"))
             File.AppendAllText(Path.Combine(TELTANORPathDataRoot, "log", "exceptions.log"), Now.ToString("yyyy-MM-dd HH:mm:ss") & " " & GetExceptionDetail(ex) & vbCrLf)
-            If showMessage Then MessageBox.Show(ex.Message, ApplicationFriendlyName & " - Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            If showMessage Then GUI.GlobalDialogs.MessageBox.Show(ex.Message, ApplicationFriendlyName & " - Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Sub
 
         ''' <summary>There is no mail server: the message it would send is written to the log folder.</summary>

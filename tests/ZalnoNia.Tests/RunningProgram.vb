@@ -21,6 +21,10 @@ Public Class RunningProgram
         Return CType(_mainForm.Invoke(f), T)
     End Function
 
+    Public Sub OnUI(ByVal action As Action)
+        _mainForm.Invoke(action)
+    End Sub
+
     ''' <summary>Posts a help request as the suite's programs do, and waits until the window shows it.</summary>
     Public Sub Request(ByVal command As String, ByVal document As String, ByVal key As String, ByVal shown As Func(Of Boolean))
         TELTANORSystem.TELTANORNetBase.TELTANORClass.HelpAddRequest(command, document, key, "")
@@ -41,6 +45,25 @@ Public Class RunningProgram
                                   End Function)
         Xdotool("mousemove " & where.X & " " & where.Y & " click 1")
     End Sub
+
+    ''' <summary>Clicks a menu item or button of the main window without waiting for what it opens.</summary>
+    Public Sub Click(ByVal item As Func(Of ToolStripItem))
+        OnUI(Sub() _mainForm.BeginInvoke(New Action(Sub() item().PerformClick())))
+    End Sub
+
+    ''' <summary>Waits for the dialog with that title and closes it; gives the text of its controls.</summary>
+    Public Function CloseDialog(ByVal title As String) As String
+        Dim dialog As Form = Nothing
+        If Not TestRoot.WaitFor(Function() OnUI(Function()
+                                                    dialog = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Visible AndAlso f.Text = title)
+                                                    Return dialog IsNot Nothing
+                                                End Function)) Then Throw New TimeoutException(title)
+        Return OnUI(Function()
+                        Dim text As String = String.Join(vbLf, dialog.Controls.Cast(Of Control).Select(Function(c) c.Text))
+                        dialog.Close()
+                        Return text
+                    End Function)
+    End Function
 
     Public Shared Sub Xdotool(ByVal arguments As String)
         Using run As Process = Process.Start(New ProcessStartInfo("xdotool", arguments) With {.UseShellExecute = False})

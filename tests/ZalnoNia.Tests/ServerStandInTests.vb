@@ -31,11 +31,10 @@ Public Class ServerStandInTests
     <Fact>
     Public Sub SettingsSavedAtClosingAreAppliedAtTheNextStart()
         Program.Request("showmain", "", "", Function() True)
-        Program.OnUI(Function()
+        Program.OnUI(Sub()
                          _mainForm.Size = New Size(1001, 702)
                          _mainForm.Close()
-                         Return True
-                     End Function)
+                     End Sub)
         Dim settings As String = Path.Combine(Program.Root.Path, "xds", "settings_jdoe_zalnonia.txt")
         Assert.True(TestRoot.WaitFor(Function() File.ReadAllText(settings).Contains("GENERAL|frmmain-height|702")))
         ' the next start: the settings are fetched, and the main form applies them when it loads
@@ -49,18 +48,8 @@ Public Class ServerStandInTests
 
     <Fact>
     Public Sub ClientServerStatusShowsTheSessionAndStatusLines()
-        Dim statusItem As ToolStripMenuItem = Program.OnUI(Function() _mainForm.tsmShowStatus)
-        Program.OnUI(Function() _mainForm.BeginInvoke(New Action(Sub() statusItem.PerformClick())))
-        Dim status As Form = Nothing
-        Assert.True(TestRoot.WaitFor(Function() Program.OnUI(Function()
-                                                                 status = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Text = "ZalnoNia Client-Server Status")
-                                                                 Return status IsNot Nothing
-                                                             End Function)))
-        Dim text As String = Program.OnUI(Function() status.Controls(0).Text)
-        Program.OnUI(Function()
-                         status.Close()
-                         Return True
-                     End Function)
+        Program.Click(Function() _mainForm.tsmShowStatus)
+        Dim text As String = Program.CloseDialog("ZalnoNia Client-Server Status")
         Assert.Contains("Server: localhost", text)
         Assert.Contains("CreateNewVideoandDocumentsFile - Done", text)
     End Sub

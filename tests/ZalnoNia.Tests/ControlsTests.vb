@@ -1,0 +1,87 @@
+''' <summary>The framework's grids, dialogs and status strip as the panels use them.</summary>
+<Collection("program")>
+Public Class ControlsTests
+    Private ReadOnly Program As RunningProgram
+
+    Public Sub New(ByVal program As RunningProgram)
+        Me.Program = program
+    End Sub
+
+    Private Sub ShowDocuments()
+        Program.Request("showmain", "", "", Function() _mainForm.CtrlQSSNETSearch IsNot Nothing AndAlso _mainForm.CtrlQSSNETSearch.Visible)
+    End Sub
+
+    Private Function DocumentRows() As List(Of String)
+        Return Program.Column(Function() _mainForm.CtrlQSSNETSearch.grdSearchResults, "colHelpName")
+    End Function
+
+    <Fact>
+    Public Sub GridOutputWritesTheRowsAndTheVideoPanelRefusesWithNoColumns()
+        ShowDocuments()
+        Program.Click(Function() _mainForm.tsbGridOutput)
+        Dim message As String = Program.CloseDialog("Grid Output")
+        Dim output As String = message.Split(CChar(vbLf))(0).Substring(message.IndexOf("/"))
+        Assert.StartsWith(Path.Combine(Program.Root.Path, "qccuser"), output)
+        Assert.Equal(1 + DocumentRows.Count, File.ReadAllLines(output).Length)
+
+        Program.Request("video", "", "", Function() _mainForm.CtrlVideoSearch IsNot Nothing AndAlso _mainForm.CtrlVideoSearch.Visible)
+        Program.OnUI(Sub()
+                         For Each column As String In {"colVideoType", "colVideoProgramDesc", "colVideoProgramID", "colVideoSecurity", "colVideoDesc"}
+                             _mainForm.CtrlVideoSearch.grdVideoSearchResults.Columns(column).Visible = False
+                         Next
+                     End Sub)
+        Program.Click(Function() _mainForm.tsbGridOutput)
+        Program.CloseDialog("Output empty Grid?")
+        Program.OnUI(Sub()
+                         For Each column As String In {"colVideoType", "colVideoProgramDesc", "colVideoProgramID", "colVideoSecurity", "colVideoDesc"}
+                             _mainForm.CtrlVideoSearch.grdVideoSearchResults.Columns(column).Visible = True
+                         Next
+                     End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PrintScreenSavesThePictureOfTheWindow()
+        ShowDocuments()
+        Program.Click(Function() _mainForm.tsbPrintScreen)
+        Dim message As String = Program.CloseDialog("Print Screen")
+        Assert.True(File.Exists(message.Split(CChar(vbLf))(0).Substring(message.IndexOf("/"))))
+    End Sub
+
+    <Fact>
+    Public Sub AboutShowsTheProgramAndItsVersion()
+        Program.Click(Function() _mainForm.AboutToolStripMenuItem)
+        Assert.Contains("ZalnoNia" & vbCrLf & "Version " & GetType(frmMain).Assembly.GetName.Version.ToString, Program.CloseDialog("About ZalnoNia"))
+    End Sub
+
+    <Fact>
+    Public Sub ClearSelectionShowsAllDocumentsAgain()
+        ShowDocuments()
+        Dim all As Integer = DocumentRows.Count
+        Program.OnUI(Sub() _mainForm.CtrlQSSNETSearch.txtHelpInfoFrom.Text = "manual")
+        Assert.True(TestRoot.WaitFor(Function() DocumentRows.Count = 2), String.Join(" ", DocumentRows))
+        Program.Click(Function() _mainForm.tsbClearSelection)
+        Assert.True(TestRoot.WaitFor(Function() DocumentRows.Count = all))
+        Assert.Equal("", Program.OnUI(Function() _mainForm.CtrlQSSNETSearch.txtHelpInfoFrom.Text))
+    End Sub
+
+    <Fact>
+    Public Sub FavouritesDroppedInAreWrittenOutAndMarkedGreen()
+        ShowDocuments()
+        File.WriteAllText(Path.Combine(Program.Root.Path, "docs", "favoritesIn.txt"), "userguide^User Guide for the whole suite" & vbLf)
+        Assert.True(TestRoot.WaitFor(Function() Not File.Exists(Path.Combine(Program.Root.Path, "docs", "favoritesIn.txt"))))
+        Assert.Contains("userguide^User Guide for the whole suite", File.ReadAllLines(Path.Combine(Program.Root.Path, "docs", "favoritesOut.txt")))
+        ShowDocuments()
+        Assert.Equal(Color.LightGreen, Program.OnUI(Function() _mainForm.CtrlQSSNETSearch.grdSearchResults.Rows(DocumentRows.IndexOf("userguide")).DefaultCellStyle.BackColor))
+    End Sub
+
+    <Fact>
+    Public Sub UsersecSearchHighlightsTheMatchesAndGoesToTheFirst()
+        Program.Request("usersec", "", "", Function() _mainForm.CtrlUsersecSearch IsNot Nothing AndAlso _mainForm.CtrlUsersecSearch.Visible)
+        Program.OnUI(Sub() _mainForm.CtrlUsersecSearch.txtUsersecSearch.Text = "print")
+        Assert.True(TestRoot.WaitFor(Function() Program.OnUI(Function() _mainForm.CtrlUsersecSearch.dgvUserSec.CurrentRow IsNot Nothing AndAlso
+                                                                 Convert.ToString(_mainForm.CtrlUsersecSearch.dgvUserSec.CurrentRow.Cells("colUsersecID").Value).Trim = "APPRINT")), Program.OnUI(Function() Convert.ToString(_mainForm.CtrlUsersecSearch.dgvUserSec.CurrentRow?.Cells("colUsersecID").Value)) & String.Join(" ", Program.Column(Function() _mainForm.CtrlUsersecSearch.dgvUserSec, "colUsersecID")))
+        Dim green = Program.OnUI(Function() _mainForm.CtrlUsersecSearch.dgvUserSec.Rows.Cast(Of DataGridViewRow).Where(Function(r) r.DefaultCellStyle.BackColor = Color.LightGreen).Select(Function(r) Convert.ToString(r.Cells("colUsersecID").Value).Trim).ToList)
+        Assert.Equal({"APPRINT"}, green)
+        Program.OnUI(Sub() _mainForm.CtrlUsersecSearch.txtUsersecSearch.Text = "")
+    End Sub
+End Class
