@@ -137,11 +137,15 @@ Public Class frmSelectVideo
         _List.Items.Add(New ListViewItem({timeStart, timeEnd, description}) With {.Tag = key})
     End Sub
 
-    ''' <summary>Orders the entries by their start time.</summary>
+    ''' <summary>Orders the entries by their start time; the first is selected.</summary>
     Public Sub InitialSort()
         Dim items = _List.Items.Cast(Of ListViewItem).OrderBy(Function(i) StartSeconds(i.Text)).ToArray
         _List.Items.Clear()
         _List.Items.AddRange(items)
+        If items.Length > 0 Then
+            items(0).Selected = True
+            items(0).Focused = True
+        End If
     End Sub
 
     Private Shared Function StartSeconds(ByVal time As String) As Double

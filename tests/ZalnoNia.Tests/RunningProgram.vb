@@ -40,6 +40,7 @@ Public Class RunningProgram
     ''' <summary>Clicks the tree node with that text, as a user does.</summary>
     Public Sub ClickTreeNode(ByVal text As String)
         Dim where As Point = OnUI(Function()
+                                      _mainForm.BringToFront()
                                       Dim node As TreeNode = _mainForm.treeAP.Nodes.Find(text, True)(0)
                                       Return _mainForm.treeAP.PointToScreen(New Point(node.Bounds.Left + 5, node.Bounds.Top + node.Bounds.Height \ 2))
                                   End Function)
