@@ -495,8 +495,8 @@ Public Class ucVideo
                                     If _HELPDOCS.Docs(si).ShortDesc.Trim.Length > 0 Then
                                         Select Case _HELPDOCS.Docs(si).Description_Option
                                             Case clsDocument.DescOption.DescriptionNotUsed
-                                            Case clsDocument.DescOption.DescriptionConcatenated : dRow.Item("dcolVideoDesc") = dRow.Item("dcolUsersecDesc").ToString & " Program: " & _HELPDOCS.Docs(si).ShortDesc
-                                            Case clsDocument.DescOption.DescriptionReplace : dRow.Item("dcolVideoDesc") = dRow.Item("dcolUsersecDesc").ToString
+                                            Case clsDocument.DescOption.DescriptionConcatenated : dRow.Item("dcolVideoDesc") = dRow.Item("dcolVideoDesc").ToString & " Program: " & _HELPDOCS.Docs(si).ShortDesc
+                                            Case clsDocument.DescOption.DescriptionReplace : dRow.Item("dcolVideoDesc") = dRow.Item("dcolVideoDesc").ToString
                                             ' Unlisted options replace the video description with
                                             ' the link's short description.
                                             Case Else : dRow.Item("dcolVideoDesc") = _HELPDOCS.Docs(si).ShortDesc

@@ -42,6 +42,8 @@ Public Class CatalogueTests
         Assert.Equal({"intro", "tipfav"}, ids.OrderBy(Function(i) i))
         Assert.Equal("Yes (3)", indexes(ids.IndexOf("intro")))
         Assert.Equal("Yes (2)", indexes(ids.IndexOf("tipfav")))
+        ' option b of the program link adds its text to the video's description
+        Assert.Equal("Getting started with the suite Program: AP tour", Program.Column(Function() _mainForm.CtrlVideoSearch.grdVideoSearchResults, "colVideoDesc")(ids.IndexOf("intro")))
     End Sub
 
     <Fact>
