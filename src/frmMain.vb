@@ -1635,7 +1635,7 @@ tsbClearSelection.EnabledChanged, tsbGridOutput.EnabledChanged
             For intI As Integer = 0 To _HELPDOCS.Count - 1
                 If _ctrlucSearch.grdSearchResults.Rows(_ctrlucSearch.grdSearchResults.RowIndex).Cells(1).Value Is Nothing Then
                 Else
-                    If _HELPDOCS.MatchLineType(_HELPDOCS.Docs(intI).Line_Type, MASTERFILES_Client) Then
+                    If _HELPDOCS.MatchLineType(_HELPDOCS.Docs(intI).Line_Type, DocLineType.doc) Then
                         If _ctrlucSearch.grdSearchResults.Rows(_ctrlucSearch.grdSearchResults.RowIndex).Cells("colHelpName").Value.ToString.Trim.ToLower = _HELPDOCS.Docs(intI).MY_ID.Trim.ToLower Then
                             fileProper = TELTANORPathDataRoot & "\docs\" & _HELPDOCS.Docs(intI).MY_ID & IO.Path.GetExtension(_HELPDOCS.Docs(intI).FileLocation).ToLower
                             keyfileProper = TELTANORPathDataRoot & "\docs\" & _HELPDOCS.Docs(intI).MY_ID & ".keys"

@@ -85,7 +85,6 @@ Namespace TELTANORNetBase
 
         Public Property ApplicationFriendlyName As String = ""
         Public ReadOnly CmdLineDictionary As New Dictionary(Of String, String)
-        Public Const MASTERFILES_Client As Integer = 99
 
         ''' <summary>The data root: TELTANOR_DATAROOT, or teltanor in the temp folder.</summary>
         Public ReadOnly Property TELTANORPathDataRoot As String

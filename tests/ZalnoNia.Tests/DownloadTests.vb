@@ -86,4 +86,18 @@ Public Class CatalogueDownloadTests
             Assert.True(ProgramProcess.Answer("^Download Documents$", "Return"))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub CreateKeyFileWritesTheKeysOfTheSelectedDocument()
+        Dim root As New TestRoot(catalogue:=True)
+        File.WriteAllText(Path.Combine(root.Path, "xds", "session.txt"), "UserName|jdoe" & vbLf & "CID|qs" & vbLf)
+        File.Copy(Path.Combine(TestRoot.Content, "mtus_manual.pdf"), Path.Combine(root.Path, "docs", "mtus.pdf"))
+        Using zalnonia As New ProgramProcess(root)
+            zalnonia.Request("helpcmd|showmain")
+            ' the newest document, the MTUS manual, is the selected row
+            Assert.True(zalnonia.KeysInMainWindow("alt+o Down Down Return"), "menu")
+            Assert.True(ProgramProcess.Answer("^ZalnoNia$", "Return"), "done")
+            Assert.Equal({"mtus".PadRight(30) & "M0001.us.apauto", "mtus".PadRight(30) & "M0002.us.apprint"}, File.ReadAllLines(Path.Combine(root.Path, "docs", "mtus.keys")))
+        End Using
+    End Sub
 End Class
