@@ -1189,7 +1189,7 @@ Module EntryPoint
                         ' Look for UDC information and if information found load reader and drop to document
                         Try
                             For c As Integer = 0 To _HELPPTAG.Count
-                                If _HELPDOCS.MatchLineType(_HELPDOCS.Docs(c).Line_Type, clsDocumentProcessing.DocLineType.doc) = True Then
+                                If _HELPDOCS.MatchLineType(_HELPDOCS.Docs(DocumentIsPDF).Line_Type, clsDocumentProcessing.DocLineType.doc) = True Then
                                     If _HELPPTAG.Tags(c).Tag.Contains(HelpKey.Trim.ToLower) = True And HelpDocumentID.Trim.ToLower = _HELPPTAG.Tags(c).ID Then
                                         DocIsMatchId += 1
                                         docID = c

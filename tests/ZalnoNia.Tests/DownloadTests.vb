@@ -31,6 +31,14 @@ Public Class DocumentDownloadTests
         Assert.Equal(fetched + 2, DocServer.Count("mtus_manual.pdf.qzip"))
         Assert.Equal(served, File.ReadAllText(local))
     End Sub
+
+    <Fact>
+    Public Sub AKeyOpensTheDocumentAtTheNamedDestinationOfItsTag()
+        Dim viewerLog As String = Path.Combine(Program.Root.Path, "log", "hostapps.log")
+        TELTANORClass.HelpAddRequest("open", "userguide", "apentry", "")
+        Assert.True(TestRoot.WaitFor(Function() File.Exists(viewerLog) AndAlso File.ReadAllLines(viewerLog).Any(Function(l) l.Contains("filefrom=userguide.pdf;"))))
+        Assert.EndsWith("filefrom=userguide.pdf;filefromtype=M0101.mt.apentry", File.ReadAllLines(viewerLog).Last(Function(l) l.Contains("filefrom=userguide.pdf;")))
+    End Sub
 End Class
 
 ''' <summary>Starts against the documentation server, up or down, in a process of their own.</summary>
