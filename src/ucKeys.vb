@@ -410,9 +410,9 @@ Public Class ucKeys
             If (grdKeySearchResults.RowCount > 0) Then
                 With _HELPDOCS
                     For iHelpDocs As Integer = 0 To .Count - 1
-                        If grdKeySearchResults.Rows(0).Cells(1).Value Is Nothing Then Continue For
+                        If grdKeySearchResults.Rows(0).Cells("colKeyHelpName").Value Is Nothing Then Continue For
                         If .MatchLineType(.Docs(iHelpDocs).Line_Type, TELTANORSystem.clsDocumentProcessing.DocLineType.doc) Then
-                            If grdKeySearchResults.Rows(0).Cells(1).Value.ToString.Trim.ToLower = .Docs(iHelpDocs).MY_ID.Trim.ToLower Then
+                            If grdKeySearchResults.Rows(0).Cells("colKeyHelpName").Value.ToString.Trim.ToLower = .Docs(iHelpDocs).MY_ID.Trim.ToLower Then
                                 rtbDocumentDescription.Text = .Docs(iHelpDocs).ShortDesc & " --- " & vbNewLine & vbNewLine & .Docs(iHelpDocs).LongDescAll
                                 Me.Enabled = True
                                 Exit Sub

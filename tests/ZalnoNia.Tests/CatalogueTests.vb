@@ -30,6 +30,8 @@ Public Class CatalogueTests
         TestRoot.WaitFor(Function() Program.Column(Function() _mainForm.CtrlKeySearch.grdKeySearchResults, "colKey").Count > 0)
         ' modules/tasks and report examples are chosen at first; techref's report is technical
         Assert.Equal({"M0101.mt.apentry", "M0103.rx.checkrun"}, Program.Column(Function() _mainForm.CtrlKeySearch.grdKeySearchResults, "colKeyNamedDestination").OrderBy(Function(k) k))
+        ' the first row's document is described
+        Assert.StartsWith("User Guide for the whole suite --- ", Program.OnUI(Function() _mainForm.CtrlKeySearch.rtbDocumentDescription.Text))
     End Sub
 
     <Fact>
