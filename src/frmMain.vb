@@ -1500,7 +1500,7 @@ tsbClearSelection.EnabledChanged, tsbGridOutput.EnabledChanged
                 End
             End If
 
-            If WantedMenuItemName.Contains("tsmOpenDocument") Then
+            If WantedMenuItemName.Contains("OpenDocument") Then
                 ' One failure, such as a grid with no current row, skips the remaining checks in
                 ' this Try. The key search has its own Try, so it is still tried.
                 Try

@@ -94,4 +94,13 @@ Public Class ViewerTests
                          End Sub)
         End Try
     End Sub
+
+    <Fact>
+    Public Sub TheToolbarOpenButtonOpensTheSelectedDocument()
+        Program.Request("showmain", "", "", Function() _mainForm.CtrlQSSNETSearch IsNot Nothing AndAlso _mainForm.CtrlQSSNETSearch.Visible)
+        Dim selected As String = Program.OnUI(Function() _mainForm.CtrlQSSNETSearch.grdSearchResults.CurrentRow.Cells("colHelpName").Value.ToString.Trim)
+        Dim before As Integer = HostLog.Length
+        Program.Click(Function() _mainForm.tsbOpenDocument)
+        AssertStarted(Function(l) Array.IndexOf(HostLog, l) >= before AndAlso l.Contains(";filefrom=" & selected & ".pdf;"))
+    End Sub
 End Class
