@@ -2110,6 +2110,12 @@ tsbClearSelection.EnabledChanged, tsbGridOutput.EnabledChanged
     End Sub
     Private Sub tsmFAHELPOpenUsersec_Click(sender As System.Object, e As System.EventArgs) Handles tsmFAHELPOpenUsersec.Click
         Try
+            ' As the usersec panel's own menu item: the manual opens at the current usersec's
+            ' topic, or at its start when the usersec has none.
+            Dim UsersecID As String = CStr(_ctrlucUsersec.dgvUserSec.GetCellValue(0, _ctrlucUsersec.dgvUserSec.CurrentRow.Index)).ToLower
+            Dim SubTopic As String = ""
+            TELTANORClass.HelpFindKey("mtus", UsersecID, "us", SubTopic)
+            If SubTopic.Trim.Length > 0 Then HelpAddRequest("open", "mtus", UsersecID, "us") Else HelpAddRequest("open", "mtus", "", "")
         Catch ex As Exception
 
         End Try

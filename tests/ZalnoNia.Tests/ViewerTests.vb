@@ -103,4 +103,14 @@ Public Class ViewerTests
         Program.Click(Function() _mainForm.tsbOpenDocument)
         AssertStarted(Function(l) Array.IndexOf(HostLog, l) >= before AndAlso l.Contains(";filefrom=" & selected & ".pdf;"))
     End Sub
+
+    <Fact>
+    Public Sub OpenUsersecInTheMTUSManualOpensItAtTheUsersecsTag()
+        Program.Request("usersec", "", "", Function() _mainForm.CtrlUsersecSearch IsNot Nothing AndAlso _mainForm.CtrlUsersecSearch.Visible)
+        Dim row As Integer = Program.Column(Function() _mainForm.CtrlUsersecSearch.dgvUserSec, "colUsersecID").IndexOf("APPRINT")
+        Program.OnUI(Sub() _mainForm.CtrlUsersecSearch.dgvUserSec.CurrentCell = _mainForm.CtrlUsersecSearch.dgvUserSec.Rows(row).Cells(0))
+        Dim before As Integer = HostLog.Length
+        Program.Click(Function() _mainForm.tsmFAHELPOpenUsersec)
+        AssertStarted(Function(l) Array.IndexOf(HostLog, l) >= before AndAlso l.EndsWith(";filefrom=mtus.pdf;filefromtype=M0002.us.apprint"))
+    End Sub
 End Class
