@@ -1758,6 +1758,12 @@ tsbClearSelection.EnabledChanged, tsbGridOutput.EnabledChanged
                 TELTANORSystem.TELTANORNetBase.QSSXDSProxy.AddSettingsUpdate("GENERAL", "frmMain-TOP".ToLower, Me.Location.X.ToString, "frmMain Form - Top", False)
             End If
             TELTANORSystem.TELTANORNetBase.QSSXDSProxy.AddSettingsUpdate("GENERAL", "frmMain-LEFT".ToLower, "-1", "frmMain Form - Left", False)
+            ' Clear Settings on Exit puts the three window settings back to their first-start values.
+            If ClearSettingsOnExit Then
+                TELTANORSystem.TELTANORNetBase.QSSXDSProxy.AddSettingsUpdate("GENERAL", "frmMain-HEIGHT".ToLower, "802", "frmMain Form - Height", False)
+                TELTANORSystem.TELTANORNetBase.QSSXDSProxy.AddSettingsUpdate("GENERAL", "frmMain-WIDTH".ToLower, "886", "frmMain Form - Width", False)
+                TELTANORSystem.TELTANORNetBase.QSSXDSProxy.AddSettingsUpdate("GENERAL", "frmMain-TOP".ToLower, "0", "frmMain Form - Top", False)
+            End If
 
             TELTANORSystem.TELTANORNetBase.QSSXDSProxy.AddSettingsUpdate("GENERAL", "frmMain-INCTECH1".ToLower, tsmIncludeTechnicalDocs.Checked.ToString, "frmMain INCTECH1", False)
 

@@ -47,6 +47,22 @@ Public Class ServerStandInTests
     End Sub
 
     <Fact>
+    Public Sub ClearSettingsOnExitPutsTheWindowSettingsBack()
+        Program.Request("showmain", "", "", Function() True)
+        Program.OnUI(Sub()
+                         _mainForm.tsmClearSettings.PerformClick()
+                         _mainForm.Size = New Size(1003, 703)
+                         _mainForm.Close()
+                     End Sub)
+        Dim settings As String = Path.Combine(Program.Root.Path, "xds", "settings_jdoe_zalnonia.txt")
+        Try
+            Assert.True(TestRoot.WaitFor(Function() File.ReadAllLines(settings).Intersect({"GENERAL|frmmain-height|802", "GENERAL|frmmain-width|886", "GENERAL|frmmain-top|0"}).Count = 3), File.ReadAllText(settings))
+        Finally
+            Program.OnUI(Sub() _mainForm.tsmClearSettings.PerformClick())
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ClientServerStatusShowsTheSessionAndStatusLines()
         Program.Click(Function() _mainForm.tsmShowStatus)
         Dim text As String = Program.CloseDialog("ZalnoNia Client-Server Status")
