@@ -105,6 +105,7 @@ Implements TELTANORSystem.TELTANORNetBase.ITerminator
 
         TELTANORSystem.TELTANORNetBase.TELTANORGlobal.CloseProgress()
         setUpStatusStrips()
+        RegisterEventDelegates()
         DisplayStatus("Application initialized")
         Application.DoEvents()
         SetupMenuIcons()
@@ -1718,6 +1719,7 @@ tsbClearSelection.EnabledChanged, tsbGridOutput.EnabledChanged
     End Sub
 
     Private Sub UpdateProgressinStatusBar(sender As Object, progress As Integer, MSG As String)
+        RemoveHandler EntryPoint._SSCB.CloseProgress, AddressOf CloseProgressInStatusBar
         AddHandler EntryPoint._SSCB.CloseProgress, AddressOf CloseProgressInStatusBar
         _SSManager.setProgress(progress)
     End Sub
@@ -1734,6 +1736,7 @@ tsbClearSelection.EnabledChanged, tsbGridOutput.EnabledChanged
 
     Private Sub CloseProgressInStatusBar(sender As Object)
         RemoveHandler EntryPoint._SSCB.Progress, AddressOf UpdateProgressinStatusBar
+        RemoveHandler EntryPoint._SSCB.CloseProgress, AddressOf CloseProgressInStatusBar
         AddHandler EntryPoint._SSCB.StartProgress, AddressOf StartProgressInStatusBar
         _SSManager.ProgressbarPanel.Visible = False
     End Sub

@@ -386,10 +386,13 @@ Namespace TELTANORNetBase
         ''' <summary>Every usersec of the session; the usersec table has "name|settings|origin|origin detail" lines.</summary>
         Public Shared Function USERSECRequestAll(ByVal template As IMasterfileRetriever, ByVal dataType As Integer, ByVal refresh As Boolean) As Dictionary(Of String, IMasterfileRetriever)
             Dim records As New Dictionary(Of String, IMasterfileRetriever)(StringComparer.OrdinalIgnoreCase)
-            For Each line As String In ReadTable("usersec")
-                Dim f() As String = (line & "|||").Split("|"c)
+            Dim lines As List(Of String) = ReadTable("usersec")
+            For i As Integer = 0 To lines.Count - 1
+                ReportProgress(CInt(i * 100 / lines.Count), "Getting usersecs")
+                Dim f() As String = (lines(i) & "|||").Split("|"c)
                 If Not records.ContainsKey(f(0).Trim) Then records.Add(f(0).Trim, template.FromRecord(f(0).Trim.PadRight(8) & f(1).PadRight(72).Substring(0, 72) & f(2).PadRight(8) & f(3).PadRight(8)))
             Next
+            CloseProgress()
             Return records
         End Function
 

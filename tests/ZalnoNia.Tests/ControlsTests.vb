@@ -78,10 +78,22 @@ Public Class ControlsTests
     Public Sub UsersecSearchHighlightsTheMatchesAndGoesToTheFirst()
         Program.Request("usersec", "", "", Function() _mainForm.CtrlUsersecSearch IsNot Nothing AndAlso _mainForm.CtrlUsersecSearch.Visible)
         Program.OnUI(Sub() _mainForm.CtrlUsersecSearch.txtUsersecSearch.Text = "print")
-        Assert.True(TestRoot.WaitFor(Function() Program.OnUI(Function() _mainForm.CtrlUsersecSearch.dgvUserSec.CurrentRow IsNot Nothing AndAlso
-                                                                 Convert.ToString(_mainForm.CtrlUsersecSearch.dgvUserSec.CurrentRow.Cells("colUsersecID").Value).Trim = "APPRINT")), Program.OnUI(Function() Convert.ToString(_mainForm.CtrlUsersecSearch.dgvUserSec.CurrentRow?.Cells("colUsersecID").Value)) & String.Join(" ", Program.Column(Function() _mainForm.CtrlUsersecSearch.dgvUserSec, "colUsersecID")))
-        Dim green = Program.OnUI(Function() _mainForm.CtrlUsersecSearch.dgvUserSec.Rows.Cast(Of DataGridViewRow).Where(Function(r) r.DefaultCellStyle.BackColor = Color.LightGreen).Select(Function(r) Convert.ToString(r.Cells("colUsersecID").Value).Trim).ToList)
-        Assert.Equal({"APPRINT"}, green)
+        Dim green As Func(Of List(Of String)) = Function() Program.OnUI(Function() _mainForm.CtrlUsersecSearch.dgvUserSec.Rows.Cast(Of DataGridViewRow).Where(Function(r) r.DefaultCellStyle.BackColor = Color.LightGreen).Select(Function(r) Convert.ToString(r.Cells("colUsersecID").Value).Trim).ToList)
+        Assert.True(TestRoot.WaitFor(Function() green().SequenceEqual({"APPRINT"})), String.Join(" ", green()))
+        Assert.Equal("APPRINT", Program.OnUI(Function() Convert.ToString(_mainForm.CtrlUsersecSearch.dgvUserSec.CurrentRow.Cells("colUsersecID").Value).Trim))
         Program.OnUI(Sub() _mainForm.CtrlUsersecSearch.txtUsersecSearch.Text = "")
+    End Sub
+
+    <Fact>
+    Public Sub TheStatusStripShowsTheServersProgress()
+        Dim bar As Func(Of ToolStripProgressBar) = Function() _mainForm.Controls.OfType(Of StatusStrip).Single.Items.OfType(Of ToolStripProgressBar).Single
+        ' the framework reports through the status callback that main registered
+        Program.OnUI(Sub()
+                         EntryPoint._SSCB.NotifyStartProgress(Nothing)
+                         EntryPoint._SSCB.NotifyProgress(Nothing, 40, "Getting usersecs")
+                     End Sub)
+        Assert.True(Program.OnUI(Function() bar().Available And bar().Value = 40))
+        Program.OnUI(Sub() EntryPoint._SSCB.NotifyCloseProgress(Nothing))
+        Assert.False(Program.OnUI(Function() bar().Available))
     End Sub
 End Class

@@ -13,21 +13,23 @@ Public Class DocumentDownloadTests
         Dim opened As Func(Of Integer) = Function() If(File.Exists(viewerLog), File.ReadAllLines(viewerLog).Count(Function(l) l.Contains("filefrom=mtus.pdf")), 0)
         Dim local As String = Path.Combine(Program.Root.Path, "docs", "mtus.pdf")
         Dim served As String = File.ReadAllText(Path.Combine(TestRoot.Content, "mtus_manual.pdf"))
+        File.Delete(local)
         Dim fetched As Integer = DocServer.Count("mtus_manual.pdf.qzip")
+        Dim before As Integer = opened()
 
         TELTANORClass.HelpAddRequest("open", "mtus", "apauto", "")
-        Assert.True(TestRoot.WaitFor(Function() opened() = 1))
+        Assert.True(TestRoot.WaitFor(Function() opened() = before + 1))
         Assert.EndsWith("filefrom=mtus.pdf;filefromtype=M0001.us.apauto", File.ReadAllLines(viewerLog).Last)
         Assert.Equal(served, File.ReadAllText(local))
         Assert.Equal(fetched + 1, DocServer.Count("mtus_manual.pdf.qzip"))
 
         TELTANORClass.HelpAddRequest("open", "mtus", "", "")
-        Assert.True(TestRoot.WaitFor(Function() opened() = 2))
+        Assert.True(TestRoot.WaitFor(Function() opened() = before + 2))
         Assert.Equal(fetched + 1, DocServer.Count("mtus_manual.pdf.qzip"))
 
         File.WriteAllText(local, "changed")
         TELTANORClass.HelpAddRequest("open", "mtus", "", "")
-        Assert.True(TestRoot.WaitFor(Function() opened() = 3))
+        Assert.True(TestRoot.WaitFor(Function() opened() = before + 3))
         Assert.Equal(fetched + 2, DocServer.Count("mtus_manual.pdf.qzip"))
         Assert.Equal(served, File.ReadAllText(local))
     End Sub
