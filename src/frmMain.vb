@@ -2020,6 +2020,8 @@ tsbClearSelection.EnabledChanged, tsbGridOutput.EnabledChanged
         EntryPoint._mainForm.Visible = True
         EntryPoint._mainForm.TopMost = True
         EntryPoint._mainForm.TopMost = False
+        ' A survey found at start can come before any request has opened the Announcements panel.
+        If CtrlAnnounceSearch Is Nothing Then ShowMain("surv")
         If CtrlAnnounceSearch.Visible And CtrlAnnounceSearch.grdAnnounce.Rows.Count > 0 Then
             EntryPoint.WriteLog("tmrSMAC ShowSurvey - Showsurvey vis and row count")
             If CtrlAnnounceSearch.grdAnnounce.Rows(CtrlAnnounceSearch.grdAnnounce.Row.Index).Cells("colViewed").Value <> "Yes" Then

@@ -76,7 +76,7 @@ Public Class ucAnnounce
                 _CurrentRow = row
                 btnCopy.Enabled = True
                 btnOpen.Enabled = True
-                For i = 0 To __HELPSURV_DESC_RAW.GetUpperBound(0) - 1
+                For i = 0 To __HELPSURV_DESC_RAW.GetUpperBound(0)
                     ' Raw description lines carry the ID at columns 4-33 and text from 39 on.
                     ' Every matching line is appended, which joins a multi-line description.
                     If grdAnnounce.Rows(row).Cells("colAnnounceHelpName").Value.ToString.Trim.ToLower = __HELPSURV_DESC_RAW(i).Substring(4, 30).Trim.ToLower Then

@@ -67,5 +67,8 @@ Public Class CatalogueTests
     Public Sub AnnouncementsListTheActiveSurvey()
         Program.Request("showsurv", "", "", Function() _mainForm.CtrlAnnounceSearch IsNot Nothing AndAlso _mainForm.CtrlAnnounceSearch.Visible)
         Assert.Equal({"zalnoniasurv01"}, Program.Column(Function() _mainForm.CtrlAnnounceSearch.grdAnnounce, "colAnnounceHelpName"))
+        ' a click on it shows its description lines, the last line of the file among them
+        Program.OnUI(Sub() _mainForm.CtrlAnnounceSearch.ProcessGridClick(0))
+        Assert.EndsWith(vbCrLf & "Five questions about finding documents." & vbCrLf & "It takes two minutes.", Program.OnUI(Function() _mainForm.CtrlAnnounceSearch.rtbDocumentDescription.Text))
     End Sub
 End Class

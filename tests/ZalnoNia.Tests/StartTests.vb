@@ -10,4 +10,18 @@ Public Class StartTests
             Assert.Empty(Directory.GetFiles(Path.Combine(root.Path, "docs")))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub AnActiveSurveyAtStartShowsTheAnnouncementAndAsks()
+        Dim root As New TestRoot(catalogue:=True)
+        File.Delete(Path.Combine(root.Path, "updates", "zalnoniasurv01"))
+        Using zalnonia As New ProgramProcess(root)
+            ' No, then No to viewing it later: it is marked as viewed
+            Assert.True(ProgramProcess.Answer("^Show Announcement$", "Tab Return"))
+            Threading.Thread.Sleep(1000)
+            Assert.True(ProgramProcess.Answer("^Show Announcement$", "Tab Return"))
+            Assert.True(TestRoot.WaitFor(Function() File.Exists(Path.Combine(root.Path, "updates", "zalnoniasurv01"))))
+            Assert.False(File.Exists(Path.Combine(root.Path, "log", "exceptions.log")))
+        End Using
+    End Sub
 End Class
