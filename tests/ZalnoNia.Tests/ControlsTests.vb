@@ -69,7 +69,8 @@ Public Class ControlsTests
         ShowDocuments()
         File.WriteAllText(Path.Combine(Program.Root.Path, "docs", "favoritesIn.txt"), "userguide^User Guide for the whole suite" & vbLf)
         Assert.True(TestRoot.WaitFor(Function() Not File.Exists(Path.Combine(Program.Root.Path, "docs", "favoritesIn.txt"))))
-        Assert.Contains("userguide^User Guide for the whole suite", File.ReadAllLines(Path.Combine(Program.Root.Path, "docs", "favoritesOut.txt")))
+        Dim out As String = Path.Combine(Program.Root.Path, "docs", "favoritesOut.txt")
+        Assert.True(TestRoot.WaitFor(Function() File.Exists(out) AndAlso File.ReadAllLines(out).Contains("userguide^User Guide for the whole suite")))
         ShowDocuments()
         Assert.Equal(Color.LightGreen, Program.OnUI(Function() _mainForm.CtrlQSSNETSearch.grdSearchResults.Rows(DocumentRows.IndexOf("userguide")).DefaultCellStyle.BackColor))
     End Sub

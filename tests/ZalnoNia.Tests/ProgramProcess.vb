@@ -14,13 +14,14 @@ Friend Class ProgramProcess
     End Sub
 
     ''' <summary>Waits for a visible window whose title matches (a regular expression) and presses keys in it (xdotool's names).</summary>
-    Public Shared Function Answer(ByVal title As String, ByVal keys As String) As Boolean
+    Public Shared Function Answer(ByVal title As String, ByVal keys As String, Optional ByVal settleMilliseconds As Integer = 0) As Boolean
         Using search As Process = Process.Start(New ProcessStartInfo("xdotool", "search --sync --onlyvisible --name """ & title & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
             If Not search.WaitForExit(30000) Then
                 search.Kill()
                 Return False
             End If
             Dim window As String = search.StandardOutput.ReadLine
+            Threading.Thread.Sleep(settleMilliseconds)
             RunningProgram.Xdotool("mousemove 0 0")
             RunningProgram.Xdotool("windowfocus --sync " & window)
             RunningProgram.Xdotool("key --delay 200 " & keys)
@@ -35,7 +36,8 @@ Friend Class ProgramProcess
 
     ''' <summary>Presses keys in the main window once it shows the document search.</summary>
     Public Function KeysInMainWindow(ByVal keys As String) As Boolean
-        Return Answer("^All Documents .*TELTANOR/OASIS", keys)
+        ' the request that shows it pumps messages while it goes on, so it is given time to end
+        Return Answer("^All Documents .*TELTANOR/OASIS", keys, 2000)
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
