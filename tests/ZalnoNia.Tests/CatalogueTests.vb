@@ -71,4 +71,14 @@ Public Class CatalogueTests
         Program.OnUI(Sub() _mainForm.CtrlAnnounceSearch.ProcessGridClick(0))
         Assert.EndsWith(vbCrLf & "Five questions about finding documents." & vbCrLf & "It takes two minutes.", Program.OnUI(Function() _mainForm.CtrlAnnounceSearch.rtbDocumentDescription.Text))
     End Sub
+
+    <Fact>
+    Public Sub LatestChangesListTheNewestDocumentsAndVideos()
+        Dim latest As String() = File.ReadAllLines(Path.Combine(Program.Root.Path, "updates", "latesthelpchanges.txt"))
+        Assert.Equal(5, latest.Length)
+        Assert.Equal("(12/10/2026)  Video - Getting started with the suite", latest(0))
+        Assert.Equal("(11/15/2026)  Doc - Technical Reference", latest(4))
+        Program.Click(Function() _mainForm.mnuLatest)
+        Program.CloseDialog("Latest Content Changes")
+    End Sub
 End Class
