@@ -24,4 +24,15 @@ Public Class StartTests
             Assert.False(File.Exists(Path.Combine(root.Path, "log", "exceptions.log")))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub ClearAllDocumentsEmptiesTheDocumentsFolderAndEndsTheProgram()
+        Dim root As New TestRoot(catalogue:=True)
+        Using zalnonia As New ProgramProcess(root)
+            zalnonia.Request("helpcmd|showmain")
+            Assert.True(zalnonia.KeysInMainWindow("alt+f Down Down Down Down Return"))
+            Assert.True(zalnonia.Run.WaitForExit(30000))
+            Assert.Empty(Directory.GetFiles(Path.Combine(root.Path, "docs")))
+        End Using
+    End Sub
 End Class
