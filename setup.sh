@@ -1,7 +1,8 @@
 #!/usr/bin/env bash
 # Lays out ZalnoNia's data root (TELTANOR_DATAROOT, all lower case; default /tmp/teltanor).
 # Windows' file system ignores case and this one doesn't, so Docs and Updates are links to
-# docs and updates. log/LOGGINGON.txt turns ZalnoNia's log on.
+# docs and updates. log/LOGGINGON.txt, made when the log folder is first laid out, turns
+# ZalnoNia's log on.
 # Makes the documentation server stand-in's certificate once, has Mono trust it, and puts the
 # listener's certificate files in place for ports 8443 (the start command's) and 8444 (the
 # tests').
@@ -12,10 +13,10 @@
 set -e
 cd "$(dirname "$0")"
 root="${TELTANOR_DATAROOT:-/tmp/teltanor}"
-mkdir -p "$root"/{docs,updates,log,video,xds,qccuser}
+[ -d "$root/log" ] || { mkdir -p "$root/log"; touch "$root/log/LOGGINGON.txt"; }
+mkdir -p "$root"/{docs,updates,video,xds,qccuser}
 [ -e "$root/Docs" ] || ln -s docs "$root/Docs"
 [ -e "$root/Updates" ] || ln -s updates "$root/Updates"
-touch "$root/log/LOGGINGON.txt"
 
 mono="$HOME/.config/.mono"
 mkdir -p "$mono/new-certs/Trust" "$mono/httplistener"

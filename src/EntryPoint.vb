@@ -1436,7 +1436,7 @@ Module EntryPoint
         Try
             ' The arguments are key=value pairs separated by ";", so a folder, file name or
             ' destination that contains ";" would be split.
-            System.Diagnostics.Process.Start(TELTANORPathEXE & "\TELTANORControlCenter\qssnetpdfviewer.exe", "cmd=PDFVIEW;filefrompath=" & foldername & ";filefrom=" & filename & ";filefromtype=" & nameddest)
+            System.Diagnostics.Process.Start(TELTANORPathEXE & "\TELTANORControlCenter\qssnetpdfviewer.exe", "cmd=PDFVIEW;filefrompath=" & foldername.Replace("\"c, IO.Path.DirectorySeparatorChar) & ";filefrom=" & filename & ";filefromtype=" & nameddest)
 
         Catch ex As Exception
             MsgBox("Error starting Internal PDF Viewer.  Switching to Adobe." & vbCrLf & "Please try to open the PDF again.", MsgBoxStyle.Critical, "Error opening PDF Viewer")

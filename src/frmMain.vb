@@ -125,7 +125,7 @@ Implements TELTANORSystem.TELTANORNetBase.ITerminator
         End If
 
         ' get array list of upperpart lines and docs\ups from qsh2sql
-        _LinkNodes = LinkNode.RetrieveLoaded()
+        If _HELPMD_RAW IsNot Nothing Then _LinkNodes = LinkNode.RetrieveLoaded()
 
         'enforce global security on linknodes to determine 
         EnforceGlobalSecurity()
@@ -1615,7 +1615,7 @@ tsbClearSelection.EnabledChanged, tsbGridOutput.EnabledChanged
 
     Private Sub ShowDocumentsFolder()
         Try
-            Process.Start("explorer.exe", TELTANORPathDataRoot & "\docs\")
+            Process.Start("explorer.exe", (TELTANORPathDataRoot & "\docs\").Replace("\"c, IO.Path.DirectorySeparatorChar))
 
         Catch
         End Try

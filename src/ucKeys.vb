@@ -414,8 +414,7 @@ Public Class ucKeys
                         If .MatchLineType(.Docs(iHelpDocs).Line_Type, TELTANORSystem.clsDocumentProcessing.DocLineType.doc) Then
                             If grdKeySearchResults.Rows(0).Cells("colKeyHelpName").Value.ToString.Trim.ToLower = .Docs(iHelpDocs).MY_ID.Trim.ToLower Then
                                 rtbDocumentDescription.Text = .Docs(iHelpDocs).ShortDesc & " --- " & vbNewLine & vbNewLine & .Docs(iHelpDocs).LongDescAll
-                                Me.Enabled = True
-                                Exit Sub
+                                Exit For
                             End If
                         End If
                     Next
@@ -446,12 +445,11 @@ Public Class ucKeys
         dp.ProcessFile(System.IO.Path.GetFileName(DocInfo.FileLocation), TELTANORGlobal.TELTANORPathDataRoot & "\docs\", surl & System.IO.Path.GetDirectoryName(DocInfo.FileLocation), "getdoc", True)
         ' A viewer is launched only when processing was not cancelled; dp is closed in both cases.
         If Not (dp.Cancelled) Then
-            ' Only the legacy reader receives the key as the destination; the new viewer is passed
-            ' an empty string.
+            ' Both viewers receive the key as the destination.
             If _mainForm.tsmNewPDFViewer.Checked Then
-                LaunchNewPDFViewer(System.IO.Path.GetFileName(DocInfo.MY_ID) & System.IO.Path.GetExtension(DocInfo.FileLocation).ToLower, TELTANORGlobal.TELTANORPathDataRoot & "\docs\", "")
+                LaunchNewPDFViewer(System.IO.Path.GetFileName(DocInfo.MY_ID) & System.IO.Path.GetExtension(DocInfo.FileLocation).ToLower, TELTANORGlobal.TELTANORPathDataRoot & "\docs\", key)
             Else
-                _PDFReaderAll.ShowPDFFile(System.IO.Path.GetFileName(DocInfo.MY_ID) & System.IO.Path.GetExtension(DocInfo.FileLocation).ToLower, TELTANORGlobal.TELTANORPathDataRoot & "\docs\", key)
+                _PDFReaderAll.ShowPDFFile(System.IO.Path.GetFileName(DocInfo.MY_ID) & System.IO.Path.GetExtension(DocInfo.FileLocation).ToLower, TELTANORGlobal.TELTANORPathDataRoot & "\docs\", "")
             End If
         End If
         dp.Close()
@@ -494,9 +492,8 @@ Public Class ucKeys
             Dim mnuitem As New MenuItem("&View this entry in the manual [F3]")
             AddHandler mnuitem.Click, AddressOf PDFContextMenuHandler
             mnu.MenuItems.Add(mnuitem)
-            ' A new menu is built on every right click and replaces the previous one.
-            grdKeySearchResults.ContextMenu = mnu
-            grdKeySearchResults.ContextMenu.Show(grdKeySearchResults, New System.Drawing.Point(e.X, e.Y))
+            ' A new menu is built and shown on every right click.
+            mnu.Show(grdKeySearchResults, New System.Drawing.Point(e.X, e.Y))
         End If
     End Sub
     Private Sub PDFContextMenuHandler(ByVal Sender As Object, ByVal e As System.EventArgs)

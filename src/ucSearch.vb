@@ -135,8 +135,7 @@ Public Class ucSearch
                 ctmnuPDF.MenuItems.Add(mnuItem)
             End If
             'Add handler to respond
-            Me.grdSearchResults.ContextMenu = ctmnuPDF
-            grdSearchResults.ContextMenu.Show(grdSearchResults, New Point(e.X, e.Y))
+            ctmnuPDF.Show(grdSearchResults, New Point(e.X, e.Y))
         End If
     End Sub
 

@@ -771,11 +771,8 @@ BACK2:
 
             End If
 
-            'Set the ContextMenu property to the ContextMenu you created.
-            dgvUserSec.ContextMenu = cxmnu
-
             'Display the menu if the right mouse button was clicked.
-            dgvUserSec.ContextMenu.Show(dgvUserSec, New Point(e.X, e.Y))
+            cxmnu.Show(dgvUserSec, New Point(e.X, e.Y))
 
         Else
 

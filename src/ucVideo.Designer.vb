@@ -199,7 +199,7 @@ Partial Class ucVideo
         'colVideoUpdateDate
         '
         Me.colVideoUpdateDate.DataPropertyName = "dcolVideoUpdateDate"
-        DataGridViewCellStyle9.Format = "dd/MM/yyyy}"
+        DataGridViewCellStyle9.Format = "dd/MM/yyyy"
         Me.colVideoUpdateDate.DefaultCellStyle = DataGridViewCellStyle9
         Me.colVideoUpdateDate.HeaderText = "Update Date"
         Me.colVideoUpdateDate.Name = "colVideoUpdateDate"

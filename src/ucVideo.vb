@@ -791,8 +791,7 @@ Public Class ucVideo
                 AddHandler cmitm3.Click, AddressOf CopyLinkToClipboard
                 cm.MenuItems.Add(cmitm3)
 
-                grdVideoSearchResults.ContextMenu = cm
-                grdVideoSearchResults.ContextMenu.Show(grdVideoSearchResults, New Point(e.X, e.Y))
+                cm.Show(grdVideoSearchResults, New Point(e.X, e.Y))
 
             Else
                 ' A left click copies the row's video link, as the cell tooltips state.

@@ -58,13 +58,15 @@ Namespace TELTANORNetBase
         End Sub
     End Class
 
-    ''' <summary>There is no printer here: the form's picture is saved in the QCC user folder instead.</summary>
+    ''' <summary>There is no printer here: the form's picture, taken from the screen, is saved in the QCC user folder instead.</summary>
     Public Class TELTANORFormPrinter
         Public Shared Sub PrintForm(ByVal theForm As Form, ByVal landscape As Boolean, ByVal fitToPage As Boolean)
             Directory.CreateDirectory(TELTANORPathDataQCCUser)
             Dim fileName As String = Path.Combine(TELTANORPathDataQCCUser, theForm.Name & "_" & Now.ToString("yyyyMMdd_HHmmss") & ".png")
             Using picture As New Bitmap(theForm.Width, theForm.Height)
-                theForm.DrawToBitmap(picture, New Rectangle(0, 0, theForm.Width, theForm.Height))
+                Using screen As Graphics = Graphics.FromImage(picture)
+                    screen.CopyFromScreen(theForm.Bounds.Location, Point.Empty, theForm.Size)
+                End Using
                 picture.Save(fileName, Imaging.ImageFormat.Png)
             End Using
             GUI.GlobalDialogs.MessageBox.Show("The screen was printed to " & fileName, "Print Screen", MessageBoxButtons.OK, MessageBoxIcon.Information)

@@ -32,6 +32,15 @@ Public Class CatalogueTests
         Assert.Equal({"M0101.mt.apentry", "M0103.rx.checkrun"}, Program.Column(Function() _mainForm.CtrlKeySearch.grdKeySearchResults, "colKeyNamedDestination").OrderBy(Function(k) k))
         ' the first row's document is described
         Assert.StartsWith("User Guide for the whole suite --- ", Program.OnUI(Function() _mainForm.CtrlKeySearch.rtbDocumentDescription.Text))
+        ' a type ticked after that search searches again
+        Program.OnUI(Sub() _mainForm.CtrlKeySearch.qcbKeyUsersec.Checked = True)
+        Assert.True(TestRoot.WaitFor(Function() Program.Column(Function() _mainForm.CtrlKeySearch.grdKeySearchResults, "colKeyNamedDestination").Contains("M0001.us.apauto")))
+        ' a row opens its document in the viewer at its key, in the docs folder as this machine writes it
+        Dim row As Integer = Program.Column(Function() _mainForm.CtrlKeySearch.grdKeySearchResults, "colKeyNamedDestination").IndexOf("M0001.us.apauto")
+        Program.OnUI(Sub() _mainForm.BeginInvoke(New Action(Sub() _mainForm.CtrlKeySearch.ProcessGridClick(row))))
+        Dim viewerLog As String = Path.Combine(Program.Root.Path, "log", "hostapps.log")
+        Assert.True(TestRoot.WaitFor(Function() File.Exists(viewerLog) AndAlso File.ReadAllLines(viewerLog).Contains("qssnetpdfviewer.exe cmd=PDFVIEW;filefrompath=" & Program.Root.Path & "/docs/;filefrom=mtus.pdf;filefromtype=M0001.us.apauto")))
+        Program.OnUI(Sub() _mainForm.CtrlKeySearch.qcbKeyUsersec.Checked = False)
     End Sub
 
     <Fact>
@@ -46,6 +55,7 @@ Public Class CatalogueTests
         Assert.Equal("Yes (2)", indexes(ids.IndexOf("tipfav")))
         ' option b of the program link adds its text to the video's description
         Assert.Equal("Getting started with the suite Program: AP tour", Program.Column(Function() _mainForm.CtrlVideoSearch.grdVideoSearchResults, "colVideoDesc")(ids.IndexOf("intro")))
+        Assert.Equal("10/12/2026", Program.OnUI(Function() _mainForm.CtrlVideoSearch.grdVideoSearchResults.Rows(ids.IndexOf("intro")).Cells("colVideoUpdateDate").FormattedValue.ToString))
     End Sub
 
     <Fact>

@@ -44,7 +44,14 @@ Public Class ControlsTests
         ShowDocuments()
         Program.Click(Function() _mainForm.tsbPrintScreen)
         Dim message As String = Program.CloseDialog("Print Screen")
-        Assert.True(File.Exists(message.Split(CChar(vbLf))(0).Substring(message.IndexOf("/"))))
+        ' the window's controls are in the picture, not only its background
+        Using picture As New Bitmap(message.Split(CChar(vbLf))(0).Substring(message.IndexOf("/")))
+            Dim colours As New HashSet(Of Integer)
+            For i As Integer = 0 To Math.Min(picture.Width, picture.Height) - 1
+                colours.Add(picture.GetPixel(i, i).ToArgb)
+            Next
+            Assert.True(colours.Count > 3, colours.Count.ToString)
+        End Using
     End Sub
 
     <Fact>

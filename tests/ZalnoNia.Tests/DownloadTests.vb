@@ -78,6 +78,9 @@ Public Class CatalogueDownloadTests
     Public Sub WithTheServerDownAndNothingOnDiskARequestSaysHelpIsDisabled()
         Using zalnonia As New ProgramProcess(New TestRoot(catalogue:=False, documentServerPort:=8445))
             Assert.True(TestRoot.WaitFor(Function() zalnonia.Root.Log.Contains("help NOT good to go")))
+            ' a usersec request goes on without the catalogue, and shows the window with no error
+            zalnonia.Request("helpcmd|usersec")
+            Assert.True(TestRoot.WaitFor(Function() zalnonia.Root.Log.Contains("ShowMainWindow visible done")), zalnonia.Root.Log)
             zalnonia.Request("helpcmd|showmain")
             Assert.True(ProgramProcess.Answer("Help System Disabled", "Return"))
         End Using

@@ -10,6 +10,9 @@ Friend Class ProgramProcess
         Dim start As New ProcessStartInfo("mono", """" & IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ZalnoNia.exe") & """ " & String.Join(" ", arguments)) With {.UseShellExecute = False}
         start.EnvironmentVariables("TELTANOR_DATAROOT") = root.Path
         start.EnvironmentVariables("MONO_IOMAP") = "all"
+        ' the user's settings file and registry lie in the data root
+        start.EnvironmentVariables("XDG_DATA_HOME") = root.Path
+        start.EnvironmentVariables("MONO_REGISTRY_PATH") = IO.Path.Combine(root.Path, "registry")
         Run = Process.Start(start)
     End Sub
 

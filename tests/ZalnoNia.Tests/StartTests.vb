@@ -26,6 +26,34 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub TheViewerChosenBeforeExitIsChosenAtTheNextStart()
+        Dim root As New TestRoot(catalogue:=True)
+        ' Adobe's reader is registered, as a user with Acrobat has it
+        Dim acrobat As String = Path.Combine(root.Path, "registry", "LocalMachine", "software", "microsoft", "windows", "currentversion", "app paths", "acrord32.exe")
+        Directory.CreateDirectory(acrobat)
+        File.WriteAllText(Path.Combine(acrobat, "values.xml"), "<values><value name="""" type=""string"">acrord32.exe</value></values>")
+        Dim first As New ProgramProcess(root)
+        first.Request("helpcmd|showmain")
+        ' File > Select PDF Viewer > Classic Adobe Reader, then Exit
+        Assert.True(first.KeysInMainWindow("alt+f Down Right Down Return F12"))
+        Assert.True(TestRoot.WaitFor(Function() Directory.GetFiles(root.Path, "user.config", SearchOption.AllDirectories).Length > 0))
+        first.Run.Kill()
+        Using zalnonia As New ProgramProcess(root)
+            zalnonia.Request("helpcmd|open^document|userguide")
+            Assert.True(ProgramProcess.Answer("^Help Reader$", "Escape"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheLogTurnedOffStaysOffAtTheNextStart()
+        Using root As New TestRoot(catalogue:=False)
+            File.Delete(Path.Combine(root.Path, "log", "LOGGINGON.txt"))
+            root.Setup()
+            Assert.False(File.Exists(Path.Combine(root.Path, "log", "LOGGINGON.txt")))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ClearAllDocumentsEmptiesTheDocumentsFolderAndEndsTheProgram()
         Dim root As New TestRoot(catalogue:=True)
         Using zalnonia As New ProgramProcess(root)

@@ -6,9 +6,7 @@ Friend Class TestRoot
 
     ''' <param name="catalogue">lay the sample catalogue in docs, dated now, so nothing is downloaded</param>
     Public Sub New(ByVal catalogue As Boolean, Optional ByVal documentServerPort As Integer = DocServer.Port)
-        Dim setup As New ProcessStartInfo("bash", IO.Path.Combine(Repository, "setup.sh")) With {.UseShellExecute = False}
-        setup.EnvironmentVariables("TELTANOR_DATAROOT") = Path
-        Process.Start(setup).WaitForExit()
+        Setup()
         File.WriteAllText(IO.Path.Combine(Path, "xds", "settings_jdoe_zalnonia.txt"), "GENERAL|documenturl|localhost:" & documentServerPort & "/release/gold/docs/" & vbLf)
         ' the sample's active survey is marked taken, so no announcement question blocks a run
         File.WriteAllText(IO.Path.Combine(Path, "updates", "zalnoniasurv01"), "Done")
@@ -20,6 +18,13 @@ Friend Class TestRoot
             Next
             File.WriteAllLines(IO.Path.Combine(Path, "docs", "checksums.txt"), checksums)
         End If
+    End Sub
+
+    ''' <summary>Runs setup.sh on this data root, as the start command does.</summary>
+    Public Sub Setup()
+        Dim start As New ProcessStartInfo("bash", IO.Path.Combine(Repository, "setup.sh")) With {.UseShellExecute = False}
+        start.EnvironmentVariables("TELTANOR_DATAROOT") = Path
+        Process.Start(start).WaitForExit()
     End Sub
 
     Public Shared ReadOnly Property Content As String

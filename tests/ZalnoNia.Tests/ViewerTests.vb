@@ -96,6 +96,12 @@ Public Class ViewerTests
     End Sub
 
     <Fact>
+    Public Sub ShowDocumentsFolderOpensItInTheExplorer()
+        Program.Click(Function() _mainForm.tsmShowDocumentsFolder)
+        AssertStarted(Function(l) l = "explorer.exe " & Program.Root.Path & "/docs/")
+    End Sub
+
+    <Fact>
     Public Sub TheToolbarOpenButtonOpensTheSelectedDocument()
         Program.Request("showmain", "", "", Function() _mainForm.CtrlQSSNETSearch IsNot Nothing AndAlso _mainForm.CtrlQSSNETSearch.Visible)
         Dim selected As String = Program.OnUI(Function() _mainForm.CtrlQSSNETSearch.grdSearchResults.CurrentRow.Cells("colHelpName").Value.ToString.Trim)
