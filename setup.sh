@@ -8,8 +8,9 @@
 # tests').
 # Puts the host program stand-in (stubs/hostapps, built first) in place under the names
 # ZalnoNia starts: qssnetpdfviewer.exe under the data root's exe/TELTANORControlCenter, the
-# default browser (Mono's registry holds its open command; the path must be lower case) and
-# explorer.exe, a script in ~/.local/share/zalnonia-hostapps/bin, which the commands put on PATH.
+# default browser (Mono's registry, which the commands keep in ~/.local/share/zalnonia-hostapps/registry
+# by MONO_REGISTRY_PATH, holds its open command; the path must be lower case) and explorer.exe, a
+# script in ~/.local/share/zalnonia-hostapps/bin, which the commands put on PATH.
 set -e
 cd "$(dirname "$0")"
 root="${TELTANOR_DATAROOT:-/tmp/teltanor}"

@@ -6,7 +6,8 @@
 # stopped when ZalnoNia ends.
 set -e
 cd "$(dirname "$0")"
-export TELTANOR_DATAROOT="${TELTANOR_DATAROOT:-/tmp/teltanor}" MONO_IOMAP=all PATH="$HOME/.local/share/zalnonia-hostapps/bin:$PATH"
+export TELTANOR_DATAROOT="${TELTANOR_DATAROOT:-/tmp/teltanor}" MONO_IOMAP=all PATH="$HOME/.local/share/zalnonia-hostapps/bin:$PATH" \
+  MONO_REGISTRY_PATH="$HOME/.local/share/zalnonia-hostapps/registry"
 for project in src/ZalnoNia stubs/docserver/DocServer stubs/hostapps/HostApps; do
   [ -f "$(dirname $project)/bin/Debug/net48/$(basename $project).exe" ] || dotnet build $project.vbproj -v q -nologo
 done

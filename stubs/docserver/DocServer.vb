@@ -4,7 +4,6 @@
 ' QZIPandMD5.DeCompressBytes reads it. Anything else answers 404.
 ' Usage: DocServer.exe <port> [content folder]. Mono's HttpListener finds the port's
 ' certificate in ~/.config/.mono/httplistener (setup.sh puts it there).
-Imports System.IO.Compression
 
 Module DocServer
     Private Const DocsPath As String = "/release/gold/docs/"
@@ -13,7 +12,7 @@ Module DocServer
         Dim port As String = args(0)
         Dim content As String = If(args.Length > 1, args(1), Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "content"))
         Dim listener As New HttpListener
-        listener.Prefixes.Add("https://*:" & port & "/")
+        listener.Prefixes.Add("https://localhost:" & port & "/")
         listener.Start()
         Console.WriteLine("Serving " & content & " at https://localhost:" & port & DocsPath)
         Do
@@ -32,7 +31,13 @@ Module DocServer
         Dim name As String = If(requested.StartsWith(DocsPath), requested.Substring(DocsPath.Length), "")
         Dim body As Byte() = Nothing
         If name = "checksums.txt" Then
-            body = Text.Encoding.ASCII.GetBytes(String.Concat(Directory.GetFiles(content).OrderBy(Function(f) f).Select(Function(f) Path.GetFileName(f) & "|" & MD5(f) & "|" & New FileInfo(f).Length & vbCrLf)))
+            Dim files As String() = Directory.GetFiles(content)
+            Array.Sort(files)
+            Dim lines As String = ""
+            For Each f As String In files
+                lines &= Path.GetFileName(f) & "|" & MD5(f) & "|" & New FileInfo(f).Length & vbCrLf
+            Next
+            body = Text.Encoding.ASCII.GetBytes(lines)
         ElseIf name.EndsWith(".qzip") AndAlso Not name.Contains("/") AndAlso File.Exists(Path.Combine(content, name.Substring(0, name.Length - 5))) Then
             Using packed As New MemoryStream
                 Using zip As New GZipStream(packed, CompressionMode.Compress)
@@ -54,7 +59,11 @@ Module DocServer
 
     Private Function MD5(ByVal fileName As String) As String
         Using hash As Security.Cryptography.MD5 = Security.Cryptography.MD5.Create, stream As FileStream = File.OpenRead(fileName)
-            Return String.Concat(hash.ComputeHash(stream).Select(Function(b) b.ToString("x2")))
+            Dim hex As String = ""
+            For Each b As Byte In hash.ComputeHash(stream)
+                hex &= b.ToString("x2")
+            Next
+            Return hex
         End Using
     End Function
 End Module
