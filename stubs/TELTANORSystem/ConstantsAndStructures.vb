@@ -32,12 +32,6 @@ Namespace ConstantsAndStructures.TELTANORDataStructures
     End Structure
 End Namespace
 
-Namespace ConstantsAndStructures.TELTANORConstants
-End Namespace
-
-Namespace UIFramework
-End Namespace
-
 Namespace Databases.QSSCUSTM
     ''' <summary>A 256-character QSSCUSTM record: an 8-character program (or usersec) name, then its parameters.</summary>
     Public Class USERSEC256

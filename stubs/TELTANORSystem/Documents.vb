@@ -133,19 +133,26 @@ Public Class clsDocumentProcessing
     End Property
 
     Public Function MatchLineType(ByVal lineType As String, ByVal wanted As DocLineType) As Boolean
-        Return _Kinds(wanted).Contains(If(lineType, "").Trim.ToLower)
+        Return Array.IndexOf(_Kinds(wanted), If(lineType, "").Trim.ToLower) > -1
     End Function
 
     Public Sub Add(ByVal line As String, ByVal defaultDocumentURL As String)
         line = line.PadRight(500)
         Dim lineType As String = line.Substring(0, 4).Trim.ToLower
         Dim id As String = line.Substring(5, 30).Trim
-        If id.Length = 0 Or Not (_Kinds.Values.Any(Function(types) types.Contains(lineType)) Or _OtherTypes.Contains(lineType) Or lineType = "long" Or lineType = "keyw") Then
+        Dim known As Boolean = Array.IndexOf(_OtherTypes, lineType) > -1 Or lineType = "long" Or lineType = "keyw"
+        For Each types As String() In _Kinds.Values
+            If Array.IndexOf(types, lineType) > -1 Then known = True
+        Next
+        If id.Length = 0 Or Not known Then
             Document_Had_Error_Loading = True
             Exit Sub
         End If
         If lineType = "long" Or lineType = "keyw" Then
-            Dim record As clsDocument = _Docs.LastOrDefault(Function(d) d.MY_ID = id)
+            Dim record As clsDocument = Nothing
+            For Each d As clsDocument In _Docs
+                If d.MY_ID = id Then record = d
+            Next
             If record Is Nothing Then
                 Document_Had_Error_Loading = True
             ElseIf lineType = "long" Then
@@ -179,13 +186,30 @@ Public Class clsDocumentProcessing
     Public Sub CheckProgVidoUserDocLinks()
         Dim targets As New Dictionary(Of String, DocLineType) From {
             {"prog", DocLineType.down}, {"qtip", DocLineType.doc}, {"pvid", DocLineType.vids}, {"pusr", DocLineType.UsersecHelp}}
-        _Docs.RemoveAll(Function(link) targets.ContainsKey(link.Line_Type) AndAlso
-                            Not _Docs.Any(Function(d) MatchLineType(d.Line_Type, targets(link.Line_Type)) And d.MY_ID = link.Link_ID))
+        For i As Integer = _Docs.Count - 1 To 0 Step -1
+            If targets.ContainsKey(_Docs(i).Line_Type) Then
+                Dim found As Boolean = False
+                For Each d As clsDocument In _Docs
+                    If MatchLineType(d.Line_Type, targets(_Docs(i).Line_Type)) And d.MY_ID = _Docs(i).Link_ID Then found = True
+                Next
+                If Not found Then _Docs.RemoveAt(i)
+            End If
+        Next
     End Sub
 
     ''' <summary>Orders the records by type and ID, keeping the order of equal ones.</summary>
     Public Sub SortMe()
-        Dim sorted As List(Of clsDocument) = _Docs.OrderBy(Function(d) d.Line_Type, StringComparer.Ordinal).ThenBy(Function(d) d.MY_ID, StringComparer.OrdinalIgnoreCase).ToList
+        Dim sorted As New List(Of clsDocument)
+        For Each d As clsDocument In _Docs
+            Dim at As Integer = sorted.Count
+            Do While at > 0
+                Dim order As Integer = String.CompareOrdinal(sorted(at - 1).Line_Type, d.Line_Type)
+                If order = 0 Then order = String.Compare(sorted(at - 1).MY_ID, d.MY_ID, StringComparison.OrdinalIgnoreCase)
+                If order <= 0 Then Exit Do
+                at -= 1
+            Loop
+            sorted.Insert(at, d)
+        Next
         _Docs.Clear()
         _Docs.AddRange(sorted)
     End Sub
@@ -231,10 +255,21 @@ Public Class clsDocumentTagProcessing
         Dim fullTag As String = line.Substring(30).Trim
         Dim parts() As String = fullTag.Split("."c)
         _Tags.Add(New clsDocumentTag With {.ID = line.Substring(0, 30).Trim.ToLower, .FullTag = fullTag,
-                  .TagType = If(parts.Length > 1, parts(1).ToLower, ""), .Tag = If(parts.Length > 2, String.Join(".", parts.Skip(2)).ToLower, "")})
+                  .TagType = If(parts.Length > 1, parts(1).ToLower, ""), .Tag = If(parts.Length > 2, String.Join(".", parts, 2, parts.Length - 2).ToLower, "")})
     End Sub
 
     Public Sub SortMe()
-        _Tags = _Tags.OrderBy(Function(t) t.TagType, StringComparer.Ordinal).ThenBy(Function(t) t.ID, StringComparer.Ordinal).ToList
+        Dim sorted As New List(Of clsDocumentTag)
+        For Each t As clsDocumentTag In _Tags
+            Dim at As Integer = sorted.Count
+            Do While at > 0
+                Dim order As Integer = String.CompareOrdinal(sorted(at - 1).TagType, t.TagType)
+                If order = 0 Then order = String.CompareOrdinal(sorted(at - 1).ID, t.ID)
+                If order <= 0 Then Exit Do
+                at -= 1
+            Loop
+            sorted.Insert(at, t)
+        Next
+        _Tags = sorted
     End Sub
 End Class

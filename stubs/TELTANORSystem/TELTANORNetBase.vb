@@ -52,7 +52,11 @@ Namespace TELTANORNetBase
                 Directory.CreateDirectory(Folder)
                 File.Copy(seed, fileName)
             End If
-            Return File.ReadAllLines(fileName).Where(Function(l) l.Trim.Length > 0 AndAlso Not l.StartsWith("#")).ToList
+            Dim lines As New List(Of String)
+            For Each line As String In File.ReadAllLines(fileName)
+                If line.Trim.Length > 0 AndAlso Not line.StartsWith("#") Then lines.Add(line)
+            Next
+            Return lines
         End Function
 
         Friend Sub WriteTable(ByVal table As String, ByVal lines As IEnumerable(Of String))
@@ -272,7 +276,7 @@ Namespace TELTANORNetBase
             If Not File.Exists(FileOf("helprequests")) Then Return ""
             Dim lines As List(Of String) = ReadTable("helprequests")
             If lines.Count = 0 Then Return ""
-            WriteTable("helprequests", lines.Skip(1))
+            WriteTable("helprequests", lines.GetRange(1, lines.Count - 1))
             Return lines(0)
         End Function
 
@@ -296,7 +300,11 @@ Namespace TELTANORNetBase
         End Sub
 
         Public Shared Sub HelpStoreProgramLinks(ByVal links() As String)
-            WriteTable("programlinks", links.Where(Function(l) l IsNot Nothing))
+            Dim lines As New List(Of String)
+            For Each link As String In links
+                If link IsNot Nothing Then lines.Add(link)
+            Next
+            WriteTable("programlinks", lines)
         End Sub
 #End Region
 
@@ -314,7 +322,10 @@ Namespace TELTANORNetBase
         End Sub
 
         Public Shared Sub SecurityRetrieveForModule(ByVal app As String, ByVal moduleName As String)
-            If Not _Security.Keys.Any(Function(k) k.StartsWith(app & "|" & moduleName & "|", StringComparison.OrdinalIgnoreCase)) Then SecurityRequestForModule(app, moduleName)
+            For Each k As String In _Security.Keys
+                If k.StartsWith(app & "|" & moduleName & "|", StringComparison.OrdinalIgnoreCase) Then Exit Sub
+            Next
+            SecurityRequestForModule(app, moduleName)
         End Sub
 
         Public Shared Function SecurityRetrieveEnabledFlag(ByVal app As String, ByVal moduleName As String, ByVal taskName As String, ByVal isModule As Boolean) As String
@@ -376,7 +387,11 @@ Namespace TELTANORNetBase
                 _Settings(update.Key) = update.Value
             Next
             _SettingsUpdates.Clear()
-            WriteTable(_SettingsTable, _Settings.Select(Function(s) s.Key & "|" & s.Value))
+            Dim lines As New List(Of String)
+            For Each setting As KeyValuePair(Of String, String) In _Settings
+                lines.Add(setting.Key & "|" & setting.Value)
+            Next
+            WriteTable(_SettingsTable, lines)
         End Sub
 
         Public Shared Sub HelpLaunched(ByVal info As String)

@@ -2,9 +2,20 @@
 ' help reader, the web video viewer and the media player only show what they were asked to
 ' show. frmSelectVideo, the time-index dialog, is whole.
 
+''' <summary>A window that closing only hides, so it keeps what it shows (the reader its tabs, for Return to Reader Window).</summary>
+Public Class HidingForm
+    Inherits Form
+
+    Protected Overrides Sub OnFormClosing(ByVal e As FormClosingEventArgs)
+        e.Cancel = True
+        Hide()
+        MyBase.OnFormClosing(e)
+    End Sub
+End Class
+
 ''' <summary>The classic reader: a tab for each document ShowPDFFile opens.</summary>
 Public Class frmHelpReader
-    Inherits Form
+    Inherits HidingForm
 
     Public WithEvents TabControl1 As New TabControl With {.Dock = DockStyle.Fill}
     Private ReadOnly _ReturnToReader As ToolStripMenuItem
@@ -29,18 +40,11 @@ Public Class frmHelpReader
         Show()
         Activate()
     End Sub
-
-    Protected Overrides Sub OnFormClosing(ByVal e As FormClosingEventArgs)
-        ' Closing only hides the reader, which keeps its tabs for Return to Reader Window.
-        e.Cancel = True
-        Hide()
-        MyBase.OnFormClosing(e)
-    End Sub
 End Class
 
 ''' <summary>The web video viewer: shows the video's address and description.</summary>
 Public Class frmVideo
-    Inherits Form
+    Inherits HidingForm
 
     Private ReadOnly _Info As New TextBox With {.Multiline = True, .ReadOnly = True, .Dock = DockStyle.Fill}
 
@@ -60,17 +64,11 @@ Public Class frmVideo
         Text = "Video - " & doc.ShortDesc
         _Info.Text = "Playing: " & doc.FileLocation & vbCrLf & vbCrLf & doc.ShortDesc & vbCrLf & doc.LongDescAll
     End Sub
-
-    Protected Overrides Sub OnFormClosing(ByVal e As FormClosingEventArgs)
-        e.Cancel = True
-        Hide()
-        MyBase.OnFormClosing(e)
-    End Sub
 End Class
 
 ''' <summary>The media player: shows what it plays and the time range; a button asks for the time indexes.</summary>
 Public Class frmVideomPlayer
-    Inherits Form
+    Inherits HidingForm
 
     Public Event ChangeTimeIndex(ByVal VideoIndex As Integer)
 
@@ -99,12 +97,6 @@ Public Class frmVideomPlayer
 
     Private Sub _TimeIndexButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles _TimeIndexButton.Click
         RaiseEvent ChangeTimeIndex(_DocIndex)
-    End Sub
-
-    Protected Overrides Sub OnFormClosing(ByVal e As FormClosingEventArgs)
-        e.Cancel = True
-        Hide()
-        MyBase.OnFormClosing(e)
     End Sub
 End Class
 
@@ -139,10 +131,17 @@ Public Class frmSelectVideo
 
     ''' <summary>Orders the entries by their start time; the first is selected.</summary>
     Public Sub InitialSort()
-        Dim items = _List.Items.Cast(Of ListViewItem).OrderBy(Function(i) StartSeconds(i.Text)).ToArray
+        Dim items As New List(Of ListViewItem)
+        For Each item As ListViewItem In _List.Items
+            Dim at As Integer = items.Count
+            Do While at > 0 AndAlso StartSeconds(items(at - 1).Text) > StartSeconds(item.Text)
+                at -= 1
+            Loop
+            items.Insert(at, item)
+        Next
         _List.Items.Clear()
-        _List.Items.AddRange(items)
-        If items.Length > 0 Then
+        _List.Items.AddRange(items.ToArray)
+        If items.Count > 0 Then
             items(0).Selected = True
             items(0).Focused = True
         End If

@@ -63,6 +63,11 @@ Public Class CatalogueTests
         Program.Request("usersec", "", "", Function() _mainForm.CtrlUsersecSearch IsNot Nothing AndAlso _mainForm.CtrlUsersecSearch.Visible)
         Dim ids = Program.Column(Function() _mainForm.CtrlUsersecSearch.dgvUserSec, "colUsersecID")
         Dim descriptions = Program.Column(Function() _mainForm.CtrlUsersecSearch.dgvUserSec, "colUsersecDesc")
+        Dim settings = Program.Column(Function() _mainForm.CtrlUsersecSearch.dgvUserSec, "colUsersec")
+        Dim origins = Program.Column(Function() _mainForm.CtrlUsersecSearch.dgvUserSec, "colUsersecOrigin")
+        ' each with its settings and the record they come from
+        Assert.Equal("LASER1^^2|DISTRICT:0042", settings(ids.IndexOf("APPRINT")).TrimEnd("^"c) & "|" & origins(ids.IndexOf("APPRINT")))
+        Assert.Equal("Y^^N^^Y^^30|$GLOBAL", settings(ids.IndexOf("APAUTO")).TrimEnd("^"c) & "|" & origins(ids.IndexOf("APAUTO")))
         ' the customer's own record and program link, from HELPCUST
         Assert.Equal("District AP approvals", descriptions(ids.IndexOf("CUSTSEC")))
         ' option b adds the program link's text to the usersec's description

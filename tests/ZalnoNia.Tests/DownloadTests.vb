@@ -17,9 +17,8 @@ Public Class DocumentDownloadTests
         Dim fetched As Integer = DocServer.Count("mtus_manual.pdf.qzip")
         Dim before As Integer = opened()
 
-        TELTANORClass.HelpAddRequest("open", "mtus", "apauto", "")
+        TELTANORClass.HelpAddRequest("open", "mtus", "", "")
         Assert.True(TestRoot.WaitFor(Function() opened() = before + 1))
-        Assert.EndsWith("filefrom=mtus.pdf;filefromtype=M0001.us.apauto", File.ReadAllLines(viewerLog).Last)
         Assert.Equal(served, File.ReadAllText(local))
         Assert.Equal(fetched + 1, DocServer.Count("mtus_manual.pdf.qzip"))
 

@@ -27,6 +27,7 @@ Public Class StartTests
 
     <Fact>
     Public Sub TheViewerChosenBeforeExitIsChosenAtTheNextStart()
+        DocServer.EnsureRunning()
         Dim root As New TestRoot(catalogue:=True)
         ' Adobe's reader is registered, as a user with Acrobat has it
         Dim acrobat As String = Path.Combine(root.Path, "registry", "LocalMachine", "software", "microsoft", "windows", "currentversion", "app paths", "acrord32.exe")
