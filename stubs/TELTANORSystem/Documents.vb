@@ -199,20 +199,15 @@ Public Class clsDocumentProcessing
 
     ''' <summary>Orders the records by type and ID, keeping the order of equal ones.</summary>
     Public Sub SortMe()
-        Dim sorted As New List(Of clsDocument)
-        For Each d As clsDocument In _Docs
-            Dim at As Integer = sorted.Count
-            Do While at > 0
-                Dim order As Integer = String.CompareOrdinal(sorted(at - 1).Line_Type, d.Line_Type)
-                If order = 0 Then order = String.Compare(sorted(at - 1).MY_ID, d.MY_ID, StringComparison.OrdinalIgnoreCase)
-                If order <= 0 Then Exit Do
-                at -= 1
-            Loop
-            sorted.Insert(at, d)
-        Next
+        Dim sorted As List(Of clsDocument) = StableSorted(Of clsDocument)(_Docs, AddressOf ByTypeAndID)
         _Docs.Clear()
         _Docs.AddRange(sorted)
     End Sub
+
+    Private Function ByTypeAndID(ByVal a As clsDocument, ByVal b As clsDocument) As Integer
+        If a.Line_Type <> b.Line_Type Then Return String.CompareOrdinal(a.Line_Type, b.Line_Type)
+        Return String.Compare(a.MY_ID, b.MY_ID, StringComparison.OrdinalIgnoreCase)
+    End Function
 
     ''' <summary>A usersec help ID against a session usersec ID, which may come with "^" for inner spaces and padding.</summary>
     Public Function UsersecsMatch(ByVal docUsersecId As String, ByVal sessionUsersecId As String) As Boolean
@@ -259,17 +254,26 @@ Public Class clsDocumentTagProcessing
     End Sub
 
     Public Sub SortMe()
-        Dim sorted As New List(Of clsDocumentTag)
-        For Each t As clsDocumentTag In _Tags
+        _Tags = StableSorted(Of clsDocumentTag)(_Tags, AddressOf ByTypeAndID)
+    End Sub
+
+    Private Function ByTypeAndID(ByVal a As clsDocumentTag, ByVal b As clsDocumentTag) As Integer
+        If a.TagType <> b.TagType Then Return String.CompareOrdinal(a.TagType, b.TagType)
+        Return String.CompareOrdinal(a.ID, b.ID)
+    End Function
+End Class
+
+Friend Module Sorting
+    ''' <summary>The items in order, keeping the order of equal ones, as the framework's sorts do.</summary>
+    Friend Function StableSorted(Of T)(ByVal items As IEnumerable, ByVal order As Comparison(Of T)) As List(Of T)
+        Dim sorted As New List(Of T)
+        For Each item As T In items
             Dim at As Integer = sorted.Count
-            Do While at > 0
-                Dim order As Integer = String.CompareOrdinal(sorted(at - 1).TagType, t.TagType)
-                If order = 0 Then order = String.CompareOrdinal(sorted(at - 1).ID, t.ID)
-                If order <= 0 Then Exit Do
+            Do While at > 0 AndAlso order(sorted(at - 1), item) > 0
                 at -= 1
             Loop
-            sorted.Insert(at, t)
+            sorted.Insert(at, item)
         Next
-        _Tags = sorted
-    End Sub
-End Class
+        Return sorted
+    End Function
+End Module

@@ -131,14 +131,7 @@ Public Class frmSelectVideo
 
     ''' <summary>Orders the entries by their start time; the first is selected.</summary>
     Public Sub InitialSort()
-        Dim items As New List(Of ListViewItem)
-        For Each item As ListViewItem In _List.Items
-            Dim at As Integer = items.Count
-            Do While at > 0 AndAlso StartSeconds(items(at - 1).Text) > StartSeconds(item.Text)
-                at -= 1
-            Loop
-            items.Insert(at, item)
-        Next
+        Dim items As List(Of ListViewItem) = StableSorted(Of ListViewItem)(_List.Items, AddressOf ByStart)
         _List.Items.Clear()
         _List.Items.AddRange(items.ToArray)
         If items.Count > 0 Then
@@ -146,6 +139,10 @@ Public Class frmSelectVideo
             items(0).Focused = True
         End If
     End Sub
+
+    Private Shared Function ByStart(ByVal a As ListViewItem, ByVal b As ListViewItem) As Integer
+        Return StartSeconds(a.Text).CompareTo(StartSeconds(b.Text))
+    End Function
 
     Private Shared Function StartSeconds(ByVal time As String) As Double
         Dim seconds As Double = 0
