@@ -449,7 +449,7 @@ Public Class ucKeys
             If _mainForm.tsmNewPDFViewer.Checked Then
                 LaunchNewPDFViewer(System.IO.Path.GetFileName(DocInfo.MY_ID) & System.IO.Path.GetExtension(DocInfo.FileLocation).ToLower, TELTANORGlobal.TELTANORPathDataRoot & "\docs\", key)
             Else
-                _PDFReaderAll.ShowPDFFile(System.IO.Path.GetFileName(DocInfo.MY_ID) & System.IO.Path.GetExtension(DocInfo.FileLocation).ToLower, TELTANORGlobal.TELTANORPathDataRoot & "\docs\", "")
+                _PDFReaderAll.ShowPDFFile(System.IO.Path.GetFileName(DocInfo.MY_ID) & System.IO.Path.GetExtension(DocInfo.FileLocation).ToLower, TELTANORGlobal.TELTANORPathDataRoot & "\docs\", key)
             End If
         End If
         dp.Close()

@@ -83,6 +83,13 @@ Public Class ViewerTests
             __Adobe_Found = True
             Program.Request("open", "userguide", "", Function() _PDFReaderAll.Visible)
             Assert.Equal("userguide.pdf", Program.OnUI(Function() _PDFReaderAll.TabControl1.SelectedTab.Text))
+            ' and a key search row opens in it at the row's named destination
+            Program.ClickTreeNode("Key Search")
+            Assert.True(TestRoot.WaitFor(Function() Program.OnUI(Function() _mainForm.CtrlKeySearch IsNot Nothing AndAlso _mainForm.CtrlKeySearch.Visible) AndAlso
+                                             Program.Column(Function() _mainForm.CtrlKeySearch.grdKeySearchResults, "colKeyNamedDestination").Contains("M0103.rx.checkrun")))
+            Dim row As Integer = Program.Column(Function() _mainForm.CtrlKeySearch.grdKeySearchResults, "colKeyNamedDestination").IndexOf("M0103.rx.checkrun")
+            Program.OnUI(Sub() _mainForm.BeginInvoke(New Action(Sub() _mainForm.CtrlKeySearch.ProcessGridClick(row))))
+            Assert.True(TestRoot.WaitFor(Function() Program.OnUI(Function() _PDFReaderAll.TabControl1.SelectedTab.Controls(0).Text.Contains("Named destination: M0103.rx.checkrun" & vbCrLf))))
         Finally
             File.Move(viewer & ".away", viewer)
             __Adobe_Found = False
