@@ -15,6 +15,14 @@ Public Class ControlsTests
         Return Program.Column(Function() _mainForm.CtrlQSSNETSearch.grdSearchResults, "colHelpName")
     End Function
 
+    Private Sub ShowVideoColumns(visible As Boolean)
+        Program.OnUI(Sub()
+                         For Each column As String In {"colVideoType", "colVideoProgramDesc", "colVideoProgramID", "colVideoSecurity", "colVideoDesc"}
+                             _mainForm.CtrlVideoSearch.grdVideoSearchResults.Columns(column).Visible = visible
+                         Next
+                     End Sub)
+    End Sub
+
     <Fact>
     Public Sub GridOutputWritesTheRowsAndTheVideoPanelRefusesWithNoColumns()
         ShowDocuments()
@@ -25,18 +33,10 @@ Public Class ControlsTests
         Assert.Equal(1 + DocumentRows.Count, File.ReadAllLines(output).Length)
 
         Program.Request("video", "", "", Function() _mainForm.CtrlVideoSearch IsNot Nothing AndAlso _mainForm.CtrlVideoSearch.Visible)
-        Program.OnUI(Sub()
-                         For Each column As String In {"colVideoType", "colVideoProgramDesc", "colVideoProgramID", "colVideoSecurity", "colVideoDesc"}
-                             _mainForm.CtrlVideoSearch.grdVideoSearchResults.Columns(column).Visible = False
-                         Next
-                     End Sub)
+        ShowVideoColumns(False)
         Program.Click(Function() _mainForm.tsbGridOutput)
         Program.CloseDialog("Output empty Grid?")
-        Program.OnUI(Sub()
-                         For Each column As String In {"colVideoType", "colVideoProgramDesc", "colVideoProgramID", "colVideoSecurity", "colVideoDesc"}
-                             _mainForm.CtrlVideoSearch.grdVideoSearchResults.Columns(column).Visible = True
-                         Next
-                     End Sub)
+        ShowVideoColumns(True)
     End Sub
 
     <Fact>
