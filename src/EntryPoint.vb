@@ -450,13 +450,12 @@ Module EntryPoint
                 File.Exists(TELTANORPathDataRoot & "\docs\" & "helpqss.txt") = True And
                 File.Exists(TELTANORPathDataRoot & "\docs\" & "helpmd.txt") = True And
                 File.Exists(TELTANORPathDataRoot & "\docs\" & "helpdate.txt") = True Then
-            ' Only the day of the month (DateInterval.Day) is compared, not the full date.
-            ' Downloads are skipped only when all five files exist and all five pass this check.
-            If DatePart(DateInterval.Day, File.GetLastWriteTime(TELTANORPathDataRoot & "\docs\" & "checksums.txt")) = DatePart(DateInterval.Day, Now()) Then
-                If DatePart(DateInterval.Day, File.GetLastWriteTime(TELTANORPathDataRoot & "\docs\" & "helpptag.txt")) = DatePart(DateInterval.Day, Now()) Then
-                    If DatePart(DateInterval.Day, File.GetLastWriteTime(TELTANORPathDataRoot & "\docs\" & "helpqss.txt")) = DatePart(DateInterval.Day, Now()) Then
-                        If DatePart(DateInterval.Day, File.GetLastWriteTime(TELTANORPathDataRoot & "\docs\" & "helpmd.txt")) = DatePart(DateInterval.Day, Now()) Then
-                            If DatePart(DateInterval.Day, File.GetLastWriteTime(TELTANORPathDataRoot & "\docs\" & "helpdate.txt")) = DatePart(DateInterval.Day, Now()) Then
+            ' Downloads are skipped only when all five files exist and were all last written today.
+            If File.GetLastWriteTime(TELTANORPathDataRoot & "\docs\" & "checksums.txt").Date = Today Then
+                If File.GetLastWriteTime(TELTANORPathDataRoot & "\docs\" & "helpptag.txt").Date = Today Then
+                    If File.GetLastWriteTime(TELTANORPathDataRoot & "\docs\" & "helpqss.txt").Date = Today Then
+                        If File.GetLastWriteTime(TELTANORPathDataRoot & "\docs\" & "helpmd.txt").Date = Today Then
+                            If File.GetLastWriteTime(TELTANORPathDataRoot & "\docs\" & "helpdate.txt").Date = Today Then
                                 DoDownloads = False
                             End If
                         End If
@@ -588,13 +587,13 @@ Module EntryPoint
 
                                         Try
                                             ' yyyyMMdd is rearranged to MM/dd/yyyy before
-                                            ' TryParse, which reads it with the current culture's
-                                            ' date order. A start date shorter than 8 characters
-                                            ' throws in Substring and is reported in a message
-                                            ' box.
+                                            ' TryParse, which reads it in the invariant culture's
+                                            ' month-first order. A start date shorter than 8
+                                            ' characters throws in Substring and is reported in a
+                                            ' message box.
                                             Dim MyDateString As String = StartDate.Substring(4, 2) & "/" & StartDate.Substring(6, 2) & "/" & StartDate.Substring(0, 4)
                                             WriteLog("sStartDate:" & MyDateString)
-                                            If DateTime.TryParse(MyDateString, sStartDate) Then
+                                            If DateTime.TryParse(MyDateString, Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, sStartDate) Then
                                                 datesFound = True
                                             End If
                                         Catch ex As Exception
@@ -609,7 +608,7 @@ Module EntryPoint
                                                 ' becomes "MM/dd/yyyy 11:59 PM".
                                                 Dim MyDateString As String = EndDate.Substring(4, 2) & "/" & EndDate.Substring(6, 2) & "/" & EndDate.Substring(0, 4) & " 11:59 PM"
                                                 WriteLog("sEndDate:" & MyDateString)
-                                                If DateTime.TryParse(MyDateString, sEndDate) Then
+                                                If DateTime.TryParse(MyDateString, Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, sEndDate) Then
                                                     datesFound = True
                                                 End If
                                             Catch ex As Exception
@@ -920,11 +919,11 @@ Module EntryPoint
             If File.Exists(TELTANORPathDataRoot & "\Docs\" & "favoritesIn.txt") Then
                 Dim mystring() As String = File.ReadAllLines(TELTANORPathDataRoot & "\Docs\" & "favoritesIn.txt")
                 For Each line As String In mystring
-                    ' Each line is name^value, since Chr(94) is "^". The first value seen for a
-                    ' name is kept, and the file is deleted so that its contents are merged only
-                    ' once.
+                    ' Each line is name^value, since Chr(94) is "^". A line without it is skipped.
+                    ' The first value seen for a name is kept, and the file is deleted so that its
+                    ' contents are merged only once.
                     Dim aray As String() = line.Split(Chr(94))
-                    If aray(0).Trim.Length > 0 And aray(1).Trim.Length > 0 Then
+                    If aray.Length > 1 AndAlso aray(0).Trim.Length > 0 AndAlso aray(1).Trim.Length > 0 Then
                         If _FavoriteDocsList.ContainsKey(aray(0)) = False Then _FavoriteDocsList.Add(aray(0), aray(1))
                     End If
                 Next
@@ -1188,7 +1187,7 @@ Module EntryPoint
                     If HelpKey.Length > 0 Then
                         ' Look for UDC information and if information found load reader and drop to document
                         Try
-                            For c As Integer = 0 To _HELPPTAG.Count
+                            For c As Integer = 0 To _HELPPTAG.Count - 1
                                 If _HELPDOCS.MatchLineType(_HELPDOCS.Docs(DocumentIsPDF).Line_Type, clsDocumentProcessing.DocLineType.doc) = True Then
                                     If _HELPPTAG.Tags(c).Tag.Contains(HelpKey.Trim.ToLower) = True And HelpDocumentID.Trim.ToLower = _HELPPTAG.Tags(c).ID Then
                                         DocIsMatchId += 1
@@ -1265,7 +1264,7 @@ Module EntryPoint
                     Try
                         Dim MyDateString As String = StartDate.Substring(4, 2) & "/" & StartDate.Substring(6, 2) & "/" & StartDate.Substring(0, 4)
                         WriteLog("sStartDate:" & MyDateString)
-                        If DateTime.TryParse(MyDateString, sStartDate) Then
+                        If DateTime.TryParse(MyDateString, Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, sStartDate) Then
                             datesFound = True
                         End If
                     Catch ex As Exception
@@ -1276,7 +1275,7 @@ Module EntryPoint
                         Try
                             Dim MyDateString As String = EndDate.Substring(4, 2) & "/" & EndDate.Substring(6, 2) & "/" & EndDate.Substring(0, 4) & " 11:59 PM"
                             WriteLog("sEndDate:" & MyDateString)
-                            If DateTime.TryParse(MyDateString, sEndDate) Then
+                            If DateTime.TryParse(MyDateString, Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, sEndDate) Then
                                 datesFound = True
                             End If
                         Catch ex As Exception

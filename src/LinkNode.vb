@@ -191,6 +191,7 @@ Imports TELTANORSystem.TELTANORNetBase.CoreRoutines
     End Function
 
     Public Shared Shadows Function IsModuleOrTask(ByVal LN As LinkNode) As Boolean
+        If LN Is Nothing Then Return False
         Return LN.IsModule Or LN.IsTask
     End Function
 

@@ -19,9 +19,10 @@ Public Class frmDocumentProcessing
     Public Sub ProcessFile(ByVal Name As String, ByVal LocalDirectory As String, ByVal RemoteDirectory As String, ByVal Cmd As String, Optional ShowMessages As Boolean = True)
 
         Me.ShowStatusMessages = ShowMessages
+        _Cancelled = False
 
         ' Blank arguments keep the previous value, so settings carry over between calls on the
-        ' same form.
+        ' same form; Cancelled tells of this call alone.
         If Name.Trim.Length > 0 Then Me.FileName = Name
         If LocalDirectory.Trim.Length > 0 Then Me.FileLocalDirectory = LocalDirectory
         If RemoteDirectory.Trim.Length > 0 Then Me.FileRemoteDirectory = RemoteDirectory
@@ -243,7 +244,8 @@ Public Class frmDocumentProcessing
                                 ' earlier failure it stays on disk.
                                 IO.File.Delete(IO.Path.Combine(Me.FileLocalDirectory, parts(0)) & ".qzip")
                             Catch ex As Exception
-
+                                ' No document was written: the outer Catch reports it through Cancelled.
+                                Throw
                             End Try
                             pbDownloadProgress.Value = 100
                             Application.DoEvents()
@@ -482,30 +484,33 @@ Public Class frmDocumentProcessing
         If Me.FileRemoteFullName.ToLower.Contains("checksums") Then strExtension = ""
         Dim objFileStream As New IO.FileStream(Me.FileLocalFullName & strExtension, IO.FileMode.Create) 'Create the File
         Dim largestResponse = 0
-        Do 'Repeat the following code until we have completely downloaded the file
+        ' A failed read still closes the response and the file before the error goes on.
+        Try
+            Do 'Repeat the following code until we have completely downloaded the file
 
-            If (BackgroundWorker1.CancellationPending) Then
-                Exit Do
-            Else
-                intBytesRead = objHTTPWebResponse.GetResponseStream.Read(bytBuffer, 0, 100001) 'Read bytes from the file
-                intTotalRead += intBytesRead
-                If intBytesRead > largestResponse Then
-                    largestResponse = intBytesRead
+                If (BackgroundWorker1.CancellationPending) Then
+                    Exit Do
+                Else
+                    intBytesRead = objHTTPWebResponse.GetResponseStream.Read(bytBuffer, 0, 100001) 'Read bytes from the file
+                    intTotalRead += intBytesRead
+                    If intBytesRead > largestResponse Then
+                        largestResponse = intBytesRead
+                    End If
+                    If intBytesRead > 0 Then objFileStream.Write(bytBuffer, 0, intBytesRead) 'Write the bytes in the buffer to file if any have been read in
+                    intReadings += 1 'Increment count of readings so we know how frequently to update the progress bar
+                    'Only show progress bar every 10 readings or more to reduce lag, unless done
+                    If (intReadings >= 10 And swFileLoad.ElapsedMilliseconds > 0) Or intTotalLength <= intTotalRead Then
+                        Me.Invoke(objDelegate, GetDocID(_FileName) & IO.Path.GetExtension(_FileName), intTotalLength, intTotalRead, CInt(swFileLoad.ElapsedMilliseconds), largestResponse, intTotalLength <= intTotalRead)
+                        intReadings = 0
+                    End If
                 End If
-                If intBytesRead > 0 Then objFileStream.Write(bytBuffer, 0, intBytesRead) 'Write the bytes in the buffer to file if any have been read in
-                intReadings += 1 'Increment count of readings so we know how frequently to update the progress bar
-                'Only show progress bar every 10 readings or more to reduce lag, unless done
-                If (intReadings >= 10 And swFileLoad.ElapsedMilliseconds > 0) Or intTotalLength <= intTotalRead Then
-                    Me.Invoke(objDelegate, GetDocID(_FileName) & IO.Path.GetExtension(_FileName), intTotalLength, intTotalRead, CInt(swFileLoad.ElapsedMilliseconds), largestResponse, intTotalLength <= intTotalRead)
-                    intReadings = 0
-                End If
-            End If
 
-            EntryPoint.WriteLog("BackgroundWorker1_DoWork - 11 - length>" & intTotalLength.ToString & "<bytesread>" & intBytesRead.ToString & "<Total Read>" & intTotalRead.ToString & "<LargestRead>" & largestResponse.ToString & "<readings>" & intReadings.ToString)
-        Loop While (intBytesRead <> 0)
-
-        objHTTPWebResponse.GetResponseStream.Close()
-        objFileStream.Close()
+                EntryPoint.WriteLog("BackgroundWorker1_DoWork - 11 - length>" & intTotalLength.ToString & "<bytesread>" & intBytesRead.ToString & "<Total Read>" & intTotalRead.ToString & "<LargestRead>" & largestResponse.ToString & "<readings>" & intReadings.ToString)
+            Loop While (intBytesRead <> 0)
+        Finally
+            objHTTPWebResponse.GetResponseStream.Close()
+            objFileStream.Close()
+        End Try
 
         'Clean up Connections
         objHTTPWebResponse = Nothing

@@ -1632,7 +1632,7 @@ tsbClearSelection.EnabledChanged, tsbGridOutput.EnabledChanged
         Dim keyfileProper As String = ""
         Dim ID As String = ""
 
-        If _ctrlucSearch.grdSearchResults.RowIndex <> -1 Then
+        If _ctrlucSearch IsNot Nothing AndAlso _ctrlucSearch.grdSearchResults.RowIndex <> -1 Then
             For intI As Integer = 0 To _HELPDOCS.Count - 1
                 If _ctrlucSearch.grdSearchResults.Rows(_ctrlucSearch.grdSearchResults.RowIndex).Cells(1).Value Is Nothing Then
                 Else
@@ -1694,10 +1694,10 @@ tsbClearSelection.EnabledChanged, tsbGridOutput.EnabledChanged
                 writer.Write(SBOut.ToString)
             End Using
             SBOut = Nothing
+            MsgBox("Done writing Keys for: " & keyfileProper)
         Catch ex As Exception
-
+            MsgBox("Error writing Keys for: " & keyfileProper & vbNewLine & ex.Message)
         End Try
-        MsgBox("Done writing Keys for: " & keyfileProper)
 
 
     End Sub
@@ -2063,7 +2063,7 @@ tsbClearSelection.EnabledChanged, tsbGridOutput.EnabledChanged
         Next
 
 
-        For intI As Integer = 0 To _HELPDOCS.Count
+        For intI As Integer = 0 To _HELPDOCS.Count - 1
             If _HELPDOCS.Docs(intI).UpdateDate.Trim.Length = 8 Then
                 If IsNumeric(_HELPDOCS.Docs(intI).UpdateDate.Trim) And (_HELPDOCS.Docs(intI).Line_Type = "vido" Or _HELPDOCS.Docs(intI).Line_Type = "doc") Then
                     For k = 0 To 4
@@ -2115,7 +2115,7 @@ tsbClearSelection.EnabledChanged, tsbGridOutput.EnabledChanged
     End Sub
     Private Sub tsmLoadAll_Click(sender As System.Object, e As System.EventArgs) Handles tsmLoadAll.Click
         tsmLoadAll.Enabled = False
-        If _ctrlucSearch.Visible Then
+        If _ctrlucSearch IsNot Nothing AndAlso _ctrlucSearch.Visible Then
             _ctrlucSearch.LoadAllDocuments()
         End If
     End Sub

@@ -234,7 +234,7 @@ Public Module modGlobal
             ' The first entry is keyed by the video's own index, so choosing it plays from that
             ' document's start time.
             _fSelectVideo2.AddTimeIndex(CStr(VideoIndex), "0:00:00", "", "Show Full Video")
-            For x As Integer = 0 To _HELPDOCS.Count
+            For x As Integer = 0 To _HELPDOCS.Count - 1
                 ' Only Time lines that share the video's MY_ID are listed. Each is keyed by its
                 ' document index, which TimeIndex hands back.
                 If _HELPDOCS.MatchLineType(_HELPDOCS(x).Line_Type, clsDocumentProcessing.DocLineType.Time) Then
@@ -248,6 +248,7 @@ Public Module modGlobal
             _JumpToTimeIndex = -1
             _fSelectVideo2.InitialSort()
             _fSelectVideo2.ShowDialog()
+            _fSelectVideo2.Dispose()
             If _JumpToTimeIndex > -1 Then
                 ShowSelectedVideo(_HELPDOCS(VideoIndex), _HELPDOCS(_JumpToTimeIndex).TimeStart, _HELPDOCS(_JumpToTimeIndex).TimeEnd, VideoIndex, True)
             Else

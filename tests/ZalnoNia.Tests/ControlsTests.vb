@@ -74,7 +74,7 @@ Public Class ControlsTests
     <Fact>
     Public Sub FavouritesDroppedInAreWrittenOutAndMarkedGreen()
         ShowDocuments()
-        File.WriteAllText(Path.Combine(Program.Root.Path, "docs", "favoritesIn.txt"), "userguide^User Guide for the whole suite" & vbLf)
+        File.WriteAllText(Path.Combine(Program.Root.Path, "docs", "favoritesIn.txt"), vbLf & "userguide^User Guide for the whole suite" & vbLf)
         Assert.True(TestRoot.WaitFor(Function() Not File.Exists(Path.Combine(Program.Root.Path, "docs", "favoritesIn.txt"))))
         Dim out As String = Path.Combine(Program.Root.Path, "docs", "favoritesOut.txt")
         Assert.True(TestRoot.WaitFor(Function() File.Exists(out) AndAlso File.ReadAllLines(out).Contains("userguide^User Guide for the whole suite")))

@@ -91,11 +91,15 @@ Public Class CatalogueDownloadTests
         Dim root As New TestRoot(catalogue:=True)
         File.WriteAllText(Path.Combine(root.Path, "xds", "session.txt"), "UserName|jdoe" & vbLf & "CID|qs" & vbLf)
         Using zalnonia As New ProgramProcess(root)
+            ' with the usersec panel shown first, Download All has nothing to do and no error
+            zalnonia.Request("helpcmd|usersec")
+            Assert.True(ProgramProcess.Answer("^Usersec Help .*TELTANOR/OASIS", "alt+o Down Down Down Return", 2000), "usersec menu")
             zalnonia.Request("helpcmd|showmain")
             Assert.True(zalnonia.KeysInMainWindow("alt+o Down Down Down Return"), "menu")
             Assert.True(ProgramProcess.Answer("^Download Documents$", "Return"), "question")
             Assert.True(TestRoot.WaitFor(Function() Directory.GetFiles(Path.Combine(root.Path, "docs"), "*.pdf").Length = 5), String.Join(" ", Directory.GetFiles(Path.Combine(root.Path, "docs"))))
             Assert.True(ProgramProcess.Answer("^Download Documents$", "Return"))
+            Assert.False(File.Exists(Path.Combine(root.Path, "log", "exceptions.log")))
         End Using
     End Sub
 
