@@ -40,6 +40,8 @@ Public Class ucAnnounce
         _CurrentRow = -1
         ' Header cells report RowIndex -1.
         If (e.RowIndex > -1 And grdAnnounce.RowCount > 0) Then
+            ' The row's own ID is the one Mark as Viewed records, with or without a help document.
+            _ID = Convert.ToString(grdAnnounce.Rows(e.RowIndex).Cells("colAnnounceHelpName").Value)
             For i = 0 To _HELPDOCS.Count - 1
                 With grdAnnounce.Rows(e.RowIndex)
                     If .Cells("colAnnounceHelpName").Value IsNot Nothing Then
@@ -78,9 +80,10 @@ Public Class ucAnnounce
                 btnOpen.Enabled = True
                 For i = 0 To __HELPSURV_DESC_RAW.GetUpperBound(0)
                     ' Raw description lines carry the ID at columns 4-33 and text from 39 on.
-                    ' Every matching line is appended, which joins a multi-line description.
-                    If grdAnnounce.Rows(row).Cells("colAnnounceHelpName").Value.ToString.Trim.ToLower = __HELPSURV_DESC_RAW(i).Substring(4, 30).Trim.ToLower Then
-                        rtbDocumentDescription.Text += vbCrLf & __HELPSURV_DESC_RAW(i).Substring(39)
+                    ' Every matching line is appended, which joins a multi-line description. Short
+                    ' lines are padded to 39 characters, so they add an empty line.
+                    If grdAnnounce.Rows(row).Cells("colAnnounceHelpName").Value.ToString.Trim.ToLower = __HELPSURV_DESC_RAW(i).PadRight(39).Substring(4, 30).Trim.ToLower Then
+                        rtbDocumentDescription.Text += vbCrLf & __HELPSURV_DESC_RAW(i).PadRight(39).Substring(39)
                     End If
                 Next
 
@@ -163,10 +166,10 @@ Public Class ucAnnounce
                 ' the start date as yyyyMMdd and 126-133 the end date.
                 tmpstring = __HELPSURV_RAW(i).PadRight(400).Substring(117, 8).TrimEnd()
                 tmpstringend = __HELPSURV_RAW(i).PadRight(400).Substring(126, 8).TrimEnd()
-                ' yyyyMMdd becomes MM/dd/yyyy. The start is taken at 00:01 AM and the end at 11:59
-                ' PM, so the whole end day counts. A line is skipped if either date does not
-                ' parse.
-                If (DateTime.TryParse(tmpstring.Substring(4, 2) & "/" & tmpstring.Substring(6, 2) & "/" & tmpstring.Substring(0, 4) & " " & "00:01 AM", dtAnDate)) And (DateTime.TryParse(tmpstringend.Substring(4, 2) & "/" & tmpstringend.Substring(6, 2) & "/" & tmpstringend.Substring(0, 4) & " " & "11:59 PM", dtAnEndDate)) Then
+                ' yyyyMMdd becomes MM/dd/yyyy, read month first. The start is taken at 00:01 AM and
+                ' the end at 11:59 PM, so the whole end day counts. A line is skipped if either date
+                ' is shorter than eight characters or does not parse.
+                If tmpstring.Length = 8 AndAlso tmpstringend.Length = 8 AndAlso (DateTime.TryParse(tmpstring.Substring(4, 2) & "/" & tmpstring.Substring(6, 2) & "/" & tmpstring.Substring(0, 4) & " " & "00:01 AM", Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, dtAnDate)) AndAlso (DateTime.TryParse(tmpstringend.Substring(4, 2) & "/" & tmpstringend.Substring(6, 2) & "/" & tmpstringend.Substring(0, 4) & " " & "11:59 PM", Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, dtAnEndDate)) Then
                     ' Both ends of the window are inclusive, so an announcement shows from its
                     ' start minute through its end minute.
                     If (DateTime.Compare(Now, dtAnDate) >= 0) And (DateTime.Compare(Now, dtAnEndDate) <= 0) Then
@@ -240,7 +243,9 @@ Public Class ucAnnounce
 
             tmpSECGRID = Nothing
         Catch ex As Exception
-
+            ' The grid and the control are given back even when the rebinding failed.
+            grdAnnounce.Visible = True
+            Me.Enabled = True
         End Try
 
     End Sub
@@ -297,7 +302,7 @@ Public Class ucAnnounce
         End Try
     End Sub
 
-    Private Sub grdAnnounce_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles grdAnnounce.CellDoubleClick, grdAnnounce.CellContentDoubleClick
+    Private Sub grdAnnounce_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles grdAnnounce.CellDoubleClick
         Try
             If _LINK <> String.Empty Then
                 Clipboard.SetText(_LINK)

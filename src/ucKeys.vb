@@ -270,7 +270,7 @@ Public Class ucKeys
                             ' List entries map back to documents by short description,
                             ' case-insensitively; the first matching doc-type entry wins.
                             If _HELPDOCS.Docs(iHelpDocs).ShortDesc.ToLower = strEntry.ToLower Then
-                                strDocList &= _HELPDOCS.Docs(iHelpDocs).MY_ID
+                                strDocList &= "[" & _HELPDOCS.Docs(iHelpDocs).MY_ID & "]"
                                 Exit For
                             End If
                         End If
@@ -281,7 +281,7 @@ Public Class ucKeys
             'Step Through the _HELPPTAG. This has all the possible values and types of keyvalues ...
             RowMarker = 0
             For iphtags As Integer = 0 To _HELPPTAG.Count
-                If (strDocList = "*All*") Or (strDocList.Contains(_HELPPTAG.Tags(iphtags).ID)) Then
+                If (strDocList = "*All*") Or (strDocList.Contains("[" & _HELPPTAG.Tags(iphtags).ID & "]")) Then
                     If MatchKeyType(_HELPPTAG.Tags(iphtags).TagType) Then 'This filters for the tag types
                         If _HELPPTAG.Tags(iphtags).Tag.Contains(SearchText.ToLower) Then
                             With _HELPDOCS
@@ -437,22 +437,26 @@ Public Class ucKeys
     End Sub
 
     Private Sub ShowSelectedHelpInfo(ByVal DocInfo As TELTANORSystem.clsDocument, ByVal key As String)
-        Dim dp As New frmDocumentProcessing
-        ' For link type "u" the directory of FileLocation gets an https prefix; any other type
-        ' uses the directory unchanged.
-        Dim surl As String = "https://"
-        If DocInfo.FileLinkType <> "u" Then surl = ""
-        dp.ProcessFile(System.IO.Path.GetFileName(DocInfo.FileLocation), TELTANORGlobal.TELTANORPathDataRoot & "\docs\", surl & System.IO.Path.GetDirectoryName(DocInfo.FileLocation), "getdoc", True)
-        ' A viewer is launched only when processing was not cancelled; dp is closed in both cases.
-        If Not (dp.Cancelled) Then
-            ' Both viewers receive the key as the destination.
-            If _mainForm.tsmNewPDFViewer.Checked Then
-                LaunchNewPDFViewer(System.IO.Path.GetFileName(DocInfo.MY_ID) & System.IO.Path.GetExtension(DocInfo.FileLocation).ToLower, TELTANORGlobal.TELTANORPathDataRoot & "\docs\", key)
-            Else
-                _PDFReaderAll.ShowPDFFile(System.IO.Path.GetFileName(DocInfo.MY_ID) & System.IO.Path.GetExtension(DocInfo.FileLocation).ToLower, TELTANORGlobal.TELTANORPathDataRoot & "\docs\", key)
+        Try
+            Dim dp As New frmDocumentProcessing
+            ' For link type "u" the directory of FileLocation gets an https prefix; any other type
+            ' uses the directory unchanged.
+            Dim surl As String = "https://"
+            If DocInfo.FileLinkType <> "u" Then surl = ""
+            dp.ProcessFile(System.IO.Path.GetFileName(DocInfo.FileLocation), TELTANORGlobal.TELTANORPathDataRoot & "\docs\", surl & System.IO.Path.GetDirectoryName(DocInfo.FileLocation), "getdoc", True)
+            ' A viewer is launched only when processing was not cancelled; dp is closed in both cases.
+            If Not (dp.Cancelled) Then
+                ' Both viewers receive the key as the destination.
+                If _mainForm.tsmNewPDFViewer.Checked Then
+                    LaunchNewPDFViewer(System.IO.Path.GetFileName(DocInfo.MY_ID) & System.IO.Path.GetExtension(DocInfo.FileLocation).ToLower, TELTANORGlobal.TELTANORPathDataRoot & "\docs\", key)
+                Else
+                    _PDFReaderAll.ShowPDFFile(System.IO.Path.GetFileName(DocInfo.MY_ID) & System.IO.Path.GetExtension(DocInfo.FileLocation).ToLower, TELTANORGlobal.TELTANORPathDataRoot & "\docs\", key)
+                End If
             End If
-        End If
-        dp.Close()
+            dp.Close()
+        Catch ex As Exception
+            ' A failed download or display is dropped, so the caller always enables the form again.
+        End Try
     End Sub
 
     Private Sub CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles qcbKeyModulesTask.CheckedChanged,

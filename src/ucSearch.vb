@@ -249,12 +249,12 @@ Public Class ucSearch
                         If _HELPDOCS.MatchLineType(_HELPDOCS.Docs(i).Line_Type, clsDocumentProcessing.DocLineType.docprocProgramIDs) Then
                             'build strings with ids
                             If _HELPDOCS.Docs(i).ShortDesc.ToLower = progstr.ToLower Then
-                                ' Program IDs are appended with no separator, e.g. "12" and "3"
-                                ' give "123", and the document test below checks link IDs with
-                                ' Contains on this joined string. If no selected name matches a
+                                ' Program IDs are appended in brackets, e.g. "12" and "3" give
+                                ' "[12][3]", and the document test below checks bracketed link IDs
+                                ' with Contains on this joined string. If no selected name matches a
                                 ' program row, the string stays empty rather than "*All*", so the
                                 ' program filter still applies.
-                                strProgramID &= _HELPDOCS.Docs(i).MY_ID
+                                strProgramID &= "[" & _HELPDOCS.Docs(i).MY_ID & "]"
                                 Exit For
                             End If
                         End If
@@ -296,7 +296,7 @@ Public Class ucSearch
                                     If _HELPDOCS.MatchLineType(_HELPDOCS.Docs(x).Line_Type, clsDocumentProcessing.DocLineType.docprocDocumentProgramLink) Then
                                         If _HELPDOCS.Docs(x).Link_ID = _HELPDOCS.Docs(i).MY_ID Then
                                             'does it match anywhere in the string?
-                                            matchDoc = strProgramID.Contains(_HELPDOCS.Docs(x).MY_ID)
+                                            matchDoc = strProgramID.Contains("[" & _HELPDOCS.Docs(x).MY_ID & "]")
                                             If matchDoc = True Then Exit For
                                         End If
                                     End If
@@ -390,13 +390,13 @@ Public Class ucSearch
                     'process last out first
                     If _HELPDOCS.MatchLineType(_HELPDOCS.Docs(idxProgramListIDs).Line_Type, clsDocumentProcessing.DocLineType.docprocDocumentProgramLink) Then
                         ' Only programs with at least one link row are listed, each once. Repeats
-                        ' are detected with Contains on the joined ID string.
-                        If _HELPDOCS.Docs(idxProgramsIDs).MY_ID = _HELPDOCS.Docs(idxProgramListIDs).MY_ID And Not ProgramListhelp.Contains(_HELPDOCS.Docs(idxProgramListIDs).MY_ID) Then
+                        ' are detected with Contains on the joined, bracketed ID string.
+                        If _HELPDOCS.Docs(idxProgramsIDs).MY_ID = _HELPDOCS.Docs(idxProgramListIDs).MY_ID And Not ProgramListhelp.Contains("[" & _HELPDOCS.Docs(idxProgramListIDs).MY_ID & "]") Then
                             ' List items are program short descriptions.
                             ' ReturnDataSetofFilteredDocs maps them back to IDs
                             ' case-insensitively, ShowProgram case-sensitively.
                             lstSearchPrograms.Items.Add(_HELPDOCS.Docs(idxProgramsIDs).ShortDesc)
-                            ProgramListhelp = ProgramListhelp & _HELPDOCS.Docs(idxProgramListIDs).MY_ID
+                            ProgramListhelp = ProgramListhelp & "[" & _HELPDOCS.Docs(idxProgramListIDs).MY_ID & "]"
                         End If
                     End If
                 Next
@@ -611,25 +611,29 @@ Public Class ucSearch
         ' Or wouldnt show the PDF document because it was still open in windows. Work around to process
         ' Apart from the windows version of the infoform then just make call to display PDF. It is otherwise 
         ' working ok - need to go back at some point to see if the Inforform needs a system file turned or changed.
-        Dim pform As New frmDocumentProcessing
-        Dim prefix As String = "https://"
+        Try
+            Dim pform As New frmDocumentProcessing
+            Dim prefix As String = "https://"
 
-        If DocInfo.FileLinkType <> "u" Then prefix = ""
-        pform.ProcessFile(Path.GetFileName(DocInfo.FileLocation), TELTANORGlobal.TELTANORPathDataRoot & "\docs\", prefix & Path.GetDirectoryName(DocInfo.FileLocation), "getdoc", True)
+            If DocInfo.FileLinkType <> "u" Then prefix = ""
+            pform.ProcessFile(Path.GetFileName(DocInfo.FileLocation), TELTANORGlobal.TELTANORPathDataRoot & "\docs\", prefix & Path.GetDirectoryName(DocInfo.FileLocation), "getdoc", True)
 
-        ' Nothing is opened when the download dialog reports Cancelled.
-        If pform.Cancelled = False Then
-            If OpenDoc Then
-                If _mainForm.tsmNewPDFViewer.Checked Then
-                    ' The local copy is named MY_ID plus the lowercased extension of FileLocation,
-                    ' under the data root's docs folder.
-                    LaunchNewPDFViewer(Path.GetFileName(DocInfo.MY_ID) & Path.GetExtension(DocInfo.FileLocation).ToLower, TELTANORGlobal.TELTANORPathDataRoot & "\docs\", "")
-                Else
-                    _PDFReaderAll.ShowPDFFile(Path.GetFileName(DocInfo.MY_ID) & Path.GetExtension(DocInfo.FileLocation).ToLower, TELTANORGlobal.TELTANORPathDataRoot & "\docs\", "")
+            ' Nothing is opened when the download dialog reports Cancelled.
+            If pform.Cancelled = False Then
+                If OpenDoc Then
+                    If _mainForm.tsmNewPDFViewer.Checked Then
+                        ' The local copy is named MY_ID plus the lowercased extension of FileLocation,
+                        ' under the data root's docs folder.
+                        LaunchNewPDFViewer(Path.GetFileName(DocInfo.MY_ID) & Path.GetExtension(DocInfo.FileLocation).ToLower, TELTANORGlobal.TELTANORPathDataRoot & "\docs\", "")
+                    Else
+                        _PDFReaderAll.ShowPDFFile(Path.GetFileName(DocInfo.MY_ID) & Path.GetExtension(DocInfo.FileLocation).ToLower, TELTANORGlobal.TELTANORPathDataRoot & "\docs\", "")
+                    End If
                 End If
             End If
-        End If
-        pform.Close()
+            pform.Close()
+        Catch ex As Exception
+            ' A failed download or display is dropped, so the caller always enables the form again.
+        End Try
     End Sub
 
     Public Sub LoadAllDocuments()

@@ -201,12 +201,13 @@ BACK2:
                 For z = 0 To _HELPDOCS.Count - 1
                     If _HELPDOCS.MatchLineType(_HELPDOCS.Docs(z).Line_Type, clsDocumentProcessing.DocLineType.ProgramUsersec) Then
                         ' The list holds only programs with at least one ProgramUsersec line.
-                        ' progids collects IDs already listed so a program is added once. Items
+                        ' progids collects IDs already listed, each in brackets, so a program is
+                        ' added once. Items
                         ' are short descriptions, which other methods map back to IDs by
                         ' ShortDesc.
-                        If _HELPDOCS.Docs(i).MY_ID = _HELPDOCS.Docs(z).MY_ID And progids.Contains(_HELPDOCS.Docs(z).MY_ID) = False Then
+                        If _HELPDOCS.Docs(i).MY_ID = _HELPDOCS.Docs(z).MY_ID And progids.Contains("[" & _HELPDOCS.Docs(z).MY_ID & "]") = False Then
                             lstUsersecSearchPrograms.Items.Add(_HELPDOCS.Docs(i).ShortDesc)
-                            progids = progids + _HELPDOCS.Docs(z).MY_ID
+                            progids = progids + "[" & _HELPDOCS.Docs(z).MY_ID & "]"
                         End If
                     End If
                 Next
@@ -643,18 +644,17 @@ BACK2:
             If dgvUserSec.RowCount > 0 Then
 
                 For i = 0 To _HELPDOCS.Count - 1
-                    If dgvUserSec.Rows(0).Cells(1).Value IsNot Nothing Then
+                    If dgvUserSec.Rows(0).Cells("colUsersecID").Value IsNot Nothing Then
                         If _HELPDOCS.MatchLineType(_HELPDOCS.Docs(i).Line_Type, clsDocumentProcessing.DocLineType.UsersecHelp) Then
 
-                            If dgvUserSec.Rows(0).Cells(1).Value.ToString.Trim.ToLower = _HELPDOCS.Docs(i).MY_ID.Trim Then
+                            If dgvUserSec.Rows(0).Cells("colUsersecID").Value.ToString.Trim.ToLower = _HELPDOCS.Docs(i).MY_ID.Trim.ToLower Then
                                 rtbUsersecDescription.Text = _HELPDOCS.Docs(i).ShortDesc & " --- " & ControlChars.NewLine + ControlChars.NewLine + _HELPDOCS.Docs(i).LongDescAll
                                 Me.dgvUserSec.Sort(Me.dgvUserSec.Columns("colUsersecID"), System.ComponentModel.ListSortDirection.Ascending)
 
                                 Me.Enabled = True
-                                ' This early return skips the search highlighting, the
-                                ' MeInitialized flag and the focus handling at the end of the
-                                ' method.
-                                Exit Sub
+                                ' The search highlighting, the MeInitialized flag and the focus
+                                ' handling at the end of the method still follow.
+                                Exit For
                             End If
                         End If
                     End If
@@ -746,8 +746,12 @@ BACK2:
         If e.Button = Windows.Forms.MouseButtons.Right Then
             ' A right click moves the current cell to the clicked row so the menu acts on that
             ' row.
-            dgvUserSec.CurrentCell = dgvUserSec.Rows(dgvUserSec.HitTest(e.Location.X, e.Location.Y).RowIndex).Cells(0)
+            ' A click on the header or below the rows hits no row and leaves the current cell.
+            Dim hitRow As Integer = dgvUserSec.HitTest(e.Location.X, e.Location.Y).RowIndex
+            If hitRow > -1 Then dgvUserSec.CurrentCell = dgvUserSec.Rows(hitRow).Cells(0)
         End If
+        ' With no rows there is no usersec to name or open.
+        If dgvUserSec.CurrentRow Is Nothing Then Exit Sub
         ' The main form's menu text is refreshed on every mouse release to name the current row's
         ' ID.
         _mainForm.tsmFAHELPOpenUsersec.Text = "Open MTUS Manual to Usersec: " & CStr(dgvUserSec.GetCellValue(0, dgvUserSec.CurrentRow.Index)) & " [Ctrl+F1]"

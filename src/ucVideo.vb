@@ -158,7 +158,7 @@ Public Class ucVideo
     End Sub
 
     Private Sub grdVideoSearchResults_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles grdVideoSearchResults.KeyUp
-        If e.KeyData = Keys.Enter Then
+        If e.KeyData = Keys.Enter AndAlso grdVideoSearchResults.CurrentRow IsNot Nothing Then
             ProcessGridClick(grdVideoSearchResults.CurrentRow.Index)
         End If
     End Sub
@@ -305,9 +305,9 @@ Public Class ucVideo
             If _HELPDOCS.MatchLineType(_HELPDOCS.Docs(i).Line_Type, DocLineType.TELTANOR) Then
                 For j As Integer = 0 To _HELPDOCS.Count
                     If _HELPDOCS.MatchLineType(_HELPDOCS.Docs(j).Line_Type, DocLineType.UserSec) Then
-                        If _HELPDOCS.Docs(i).MY_ID = _HELPDOCS.Docs(j).MY_ID And Not program_security_ids.Contains(_HELPDOCS.Docs(j).MY_ID) Then
+                        If _HELPDOCS.Docs(i).MY_ID = _HELPDOCS.Docs(j).MY_ID And Not program_security_ids.Contains("[" & _HELPDOCS.Docs(j).MY_ID & "]") Then
                             lstVideoSearchPrograms.Items.Add(_HELPDOCS.Docs(i).ShortDesc)
-                            program_security_ids &= _HELPDOCS.Docs(j).MY_ID
+                            program_security_ids &= "[" & _HELPDOCS.Docs(j).MY_ID & "]"
                         End If
                     End If
                 Next
@@ -383,7 +383,7 @@ Public Class ucVideo
                             ' Programs are found by their description text, compared without case,
                             ' because the list box holds only descriptions. The first match wins.
                             If _HELPDOCS.Docs(i).ShortDesc.ToLower = selecteditem.ToLower Then
-                                program_security_ids &= _HELPDOCS.Docs(i).MY_ID
+                                program_security_ids &= "[" & _HELPDOCS.Docs(i).MY_ID & "]"
                                 Exit For
                             End If
                         End If
@@ -409,7 +409,7 @@ Public Class ucVideo
                         For j As Integer = 0 To _HELPDOCS.Count
                             If _HELPDOCS.MatchLineType(_HELPDOCS.Docs(j).Line_Type, DocLineType.UserSec) Then
                                 If _HELPDOCS.Docs(j).Link_ID = _HELPDOCS.Docs(i).MY_ID Then 'is it a program in the list of selected Program IDs
-                                    nextrecord_ok = program_security_ids.Contains(_HELPDOCS.Docs(j).MY_ID)
+                                    nextrecord_ok = program_security_ids.Contains("[" & _HELPDOCS.Docs(j).MY_ID & "]")
                                     If nextrecord_ok Then Exit For
                                 End If
                             End If
@@ -462,7 +462,7 @@ Public Class ucVideo
                             ''* Note: the column dcolVideoUpdateDate is a DateTime column
                             ''************************************************************ 
                             Dim dat As DateTime = _
-                                DateTime.Parse(_HELPDOCS.Docs(i).UpdateDate.Substring(4, 2) & "/" & _HELPDOCS.Docs(i).UpdateDate.Substring(6, 2) & "/" & _HELPDOCS.Docs(i).UpdateDate.Substring(0, 4))
+                                DateTime.Parse(_HELPDOCS.Docs(i).UpdateDate.Substring(4, 2) & "/" & _HELPDOCS.Docs(i).UpdateDate.Substring(6, 2) & "/" & _HELPDOCS.Docs(i).UpdateDate.Substring(0, 4), Globalization.CultureInfo.InvariantCulture)
                             dRow.Item("dcolVideoUpdateDate") = dat
 
                         Catch ex As Exception
@@ -477,7 +477,7 @@ Public Class ucVideo
                             dRow.Item("dcolVideoTimeIndex") = CountVideoTimeIndex(_HELPDOCS.Docs(i).MY_ID)
 
                         Catch ex As Exception
-                            dRow.Item("dcolVideoUpdateDate") = "None"
+                            dRow.Item("dcolVideoTimeIndex") = "None"
                         End Try
 
                         dRow.Item("dcolVideoURL") = _HELPDOCS.Docs(i).FileLocation
@@ -634,13 +634,13 @@ Public Class ucVideo
             rtbVideoDescription.Text = ""
             If grdVideoSearchResults.RowCount > 0 Then
                 For i As Integer = 0 To _HELPDOCS.Count
-                    If grdVideoSearchResults.Rows(0).Cells(1).Value IsNot Nothing Then
+                    If grdVideoSearchResults.Rows(0).Cells("colVideoID").Value IsNot Nothing Then
                         If _HELPDOCS.MatchLineType(_HELPDOCS.Docs(i).Line_Type, DocLineType.DocumentHeader) Then '8 = header record 
-                            If grdVideoSearchResults.Rows(0).Cells(1).Value.ToString.Trim.ToLower = _HELPDOCS.Docs(i).MY_ID.Trim Then
+                            If grdVideoSearchResults.Rows(0).Cells("colVideoID").Value.ToString.Trim.ToLower = _HELPDOCS.Docs(i).MY_ID.Trim.ToLower Then
                                 rtbVideoDescription.Text = _HELPDOCS.Docs(i).ShortDesc & " --- " & vbCrLf & vbCrLf & _HELPDOCS.Docs(i).LongDescAll
                                 grdVideoSearchResults.Sort(grdVideoSearchResults.Columns("colVideoUpdateDate"), System.ComponentModel.ListSortDirection.Descending)
                                 Me.Enabled = True
-                                Exit Sub
+                                Exit For
                             End If
                         End If
                     End If
@@ -903,9 +903,9 @@ Public Class ucVideo
                                 KeyondDoc = "Key Words:" & _HELPDOCS.Docs(i).KeyWordsAll
                             End If
 
-                            ' The date is read with the same yyyyMMdd slicing used when the grid
-                            ' rows are built.
-                            MsgBox("Type: " & TypeOfDoc & "    Update Date: " & CStr(DateTime.Parse(_HELPDOCS.Docs(i).UpdateDate.Substring(4, 2) & "/" & _HELPDOCS.Docs(i).UpdateDate.Substring(6, 2) & "/" & _HELPDOCS.Docs(i).UpdateDate.Substring(0, 4))) & "    ID: " & _HELPDOCS.Docs(i).MY_ID & vbCrLf & vbCrLf & _HELPDOCS.Docs(i).ShortDesc & vbCrLf & vbCrLf & _HELPDOCS.Docs(i).LongDescAll & vbCrLf & vbCrLf & KeyondDoc, vbInformation + vbOKOnly, "Video Information")
+                            ' The date is the row's, read from UpdateDate when the grid rows were
+                            ' built, or the fixed date that stands for a short or unparseable one.
+                            MsgBox("Type: " & TypeOfDoc & "    Update Date: " & CStr(grdVideoSearchResults.Rows(grdVideoSearchResults.CurrentRow.Index).Cells("colVideoUpdateDate").Value) & "    ID: " & _HELPDOCS.Docs(i).MY_ID & vbCrLf & vbCrLf & _HELPDOCS.Docs(i).ShortDesc & vbCrLf & vbCrLf & _HELPDOCS.Docs(i).LongDescAll & vbCrLf & vbCrLf & KeyondDoc, vbInformation + vbOKOnly, "Video Information")
                             Exit Sub
                         End If
                     End If

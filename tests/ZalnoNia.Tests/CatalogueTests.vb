@@ -59,6 +59,30 @@ Public Class CatalogueTests
     End Sub
 
     <Fact>
+    Public Sub VideoInformationShowsTheFixedDateForAnUnreadableUpdateDate()
+        Program.Request("video", "", "", Function() _mainForm.CtrlVideoSearch IsNot Nothing AndAlso _mainForm.CtrlVideoSearch.Visible)
+        Dim intro As clsDocument = Nothing
+        For i As Integer = 0 To _HELPDOCS.Count - 1
+            If _HELPDOCS.Docs(i).MY_ID = "intro" AndAlso _HELPDOCS.Docs(i).Line_Type = "vido" Then intro = _HELPDOCS.Docs(i)
+        Next
+        Dim updated As String = intro.UpdateDate
+        intro.UpdateDate = "2026"
+        Try
+            Program.OnUI(Sub()
+                             _mainForm.CtrlVideoSearch.SetupVideoGrid()
+                             Dim grid As DataGridView = _mainForm.CtrlVideoSearch.grdVideoSearchResults
+                             grid.CurrentCell = grid.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("colVideoID").Value.ToString.Trim = "intro").Cells("colVideoDesc")
+                         End Sub)
+            Program.Click(Function() _mainForm.tsmViewVideoInfo)
+            ' the information shows, with the date that stands for an unreadable one
+            Program.CloseDialog("Video Information")
+        Finally
+            intro.UpdateDate = updated
+            Program.OnUI(Sub() _mainForm.CtrlVideoSearch.SetupVideoGrid())
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub UsersecPanelDescribesTheSessionUsersecsThatTheRulesAllow()
         Program.Request("usersec", "", "", Function() _mainForm.CtrlUsersecSearch IsNot Nothing AndAlso _mainForm.CtrlUsersecSearch.Visible)
         Dim ids = Program.Column(Function() _mainForm.CtrlUsersecSearch.dgvUserSec, "colUsersecID")
@@ -85,6 +109,34 @@ Public Class CatalogueTests
         ' a click on it shows its description lines, the last line of the file among them
         Program.OnUI(Sub() _mainForm.CtrlAnnounceSearch.ProcessGridClick(0))
         Assert.EndsWith(vbCrLf & "Five questions about finding documents." & vbCrLf & "It takes two minutes.", Program.OnUI(Function() _mainForm.CtrlAnnounceSearch.rtbDocumentDescription.Text))
+    End Sub
+
+    <Fact>
+    Public Sub AnnouncementsSkipAnUndatedLineAndMarkTheRowMovedToAsViewed()
+        Program.Request("showsurv", "", "", Function() _mainForm.CtrlAnnounceSearch IsNot Nothing AndAlso _mainForm.CtrlAnnounceSearch.Visible)
+        Dim surveys As String() = __HELPSURV_RAW
+        Dim descriptions As String() = __HELPSURV_DESC_RAW
+        ' a line with blank dates, and a second active survey whose first description line is short
+        __HELPSURV_RAW = surveys.Concat({"surv:zalnoniasurv09                 No dates yet",
+                                         "surv:zalnoniasurv02                 Second survey".PadRight(117) & "20260201 20291231 https://www.vendor.example"}).ToArray
+        __HELPSURV_DESC_RAW = descriptions.Concat({"desczalnoniasurv02", "desczalnoniasurv02                     Three questions."}).ToArray
+        Try
+            Program.OnUI(Sub() _mainForm.CtrlAnnounceSearch.SetupAnnounceGrid())
+            Assert.Equal({"zalnoniasurv01", "zalnoniasurv02"}, Program.Column(Function() _mainForm.CtrlAnnounceSearch.grdAnnounce, "colAnnounceHelpName"))
+            Program.OnUI(Sub() _mainForm.CtrlAnnounceSearch.ProcessGridClick(1))
+            Assert.EndsWith(vbCrLf & vbCrLf & "Three questions.", Program.OnUI(Function() _mainForm.CtrlAnnounceSearch.rtbDocumentDescription.Text))
+            ' a keyboard move from the first row to the second, then Mark as Viewed
+            Program.OnUI(Sub()
+                             _mainForm.CtrlAnnounceSearch.ProcessGridClick(0)
+                             _mainForm.CtrlAnnounceSearch.grdAnnounce.CurrentCell = _mainForm.CtrlAnnounceSearch.grdAnnounce.Rows(1).Cells("colAnnounceHelpDesc")
+                             _mainForm.CtrlAnnounceSearch.btnViewed.PerformClick()
+                         End Sub)
+            Assert.True(File.Exists(Path.Combine(Program.Root.Path, "updates", "zalnoniasurv02")))
+        Finally
+            __HELPSURV_RAW = surveys
+            __HELPSURV_DESC_RAW = descriptions
+            Program.OnUI(Sub() _mainForm.CtrlAnnounceSearch.SetupAnnounceGrid())
+        End Try
     End Sub
 
     <Fact>

@@ -93,6 +93,25 @@ Public Class ControlsTests
     End Sub
 
     <Fact>
+    Public Sub AClickBelowTheRowsAndEnterInAnEmptyGridRaiseNoError()
+        Dim errors As String = Path.Combine(Program.Root.Path, "log", "exceptions.log")
+        Program.Request("usersec", "", "", Function() _mainForm.CtrlUsersecSearch IsNot Nothing AndAlso _mainForm.CtrlUsersecSearch.Visible)
+        Dim below As Point = Program.OnUI(Function() _mainForm.CtrlUsersecSearch.dgvUserSec.PointToScreen(New Point(20, _mainForm.CtrlUsersecSearch.dgvUserSec.Height - 30)))
+        RunningProgram.Xdotool("mousemove " & below.X & " " & below.Y & " click 3")
+        Threading.Thread.Sleep(2000)
+        RunningProgram.Xdotool("key Escape")
+        Assert.False(File.Exists(errors), If(File.Exists(errors), File.ReadAllText(errors), ""))
+
+        Program.Request("video", "", "", Function() _mainForm.CtrlVideoSearch IsNot Nothing AndAlso _mainForm.CtrlVideoSearch.Visible)
+        Dim grid As Func(Of DataGridView) = Function() _mainForm.CtrlVideoSearch.grdVideoSearchResults
+        Program.OnUI(Sub() _mainForm.CtrlVideoSearch.txtVideoSearch.Text = "no such video")
+        Assert.True(TestRoot.WaitFor(Function() Program.OnUI(Function() grid().Rows.Count = 0)))
+        ' Enter released in the grid, as the keyboard raises it
+        Program.OnUI(Sub() GetType(Control).GetMethod("OnKeyUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid(), {New KeyEventArgs(Keys.Enter)}))
+        Program.OnUI(Sub() _mainForm.CtrlVideoSearch.txtVideoSearch.Text = "")
+    End Sub
+
+    <Fact>
     Public Sub TheStatusStripShowsTheServersProgress()
         Dim bar As Func(Of ToolStripProgressBar) = Function() _mainForm.Controls.OfType(Of StatusStrip).Single.Items.OfType(Of ToolStripProgressBar).Single
         ' the framework reports through the status callback that main registered
