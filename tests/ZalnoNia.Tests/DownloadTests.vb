@@ -34,6 +34,27 @@ Public Class DocumentDownloadTests
     End Sub
 
     <Fact>
+    Public Sub AFailedOpenLeavesTheDocumentSearchReadyForTheNextOpen()
+        Dim viewerLog As String = Path.Combine(Program.Root.Path, "log", "hostapps.log")
+        Dim opened As Func(Of Integer) = Function() If(File.Exists(viewerLog), File.ReadAllLines(viewerLog).Count(Function(l) l.Contains("filefrom=mtus.pdf")), 0)
+        Dim checksums As String = Path.Combine(Program.Root.Path, "docs", "checksums.txt")
+        File.Copy(Path.Combine(TestRoot.Content, "mtus_manual.pdf"), Path.Combine(Program.Root.Path, "docs", "mtus.pdf"), True)
+        Program.Request("showmain", "", "", Function() _mainForm.CtrlQSSNETSearch IsNot Nothing AndAlso _mainForm.CtrlQSSNETSearch.Visible)
+        Dim row As Integer = Program.Column(Function() _mainForm.CtrlQSSNETSearch.grdSearchResults, "colHelpName").IndexOf("mtus")
+        ' without the checksum list the local copy cannot be checked, and the open fails
+        File.Move(checksums, checksums & ".away")
+        Try
+            Program.OnUI(Sub() _mainForm.CtrlQSSNETSearch.ProcessGridClick(row))
+        Finally
+            File.Move(checksums & ".away", checksums)
+        End Try
+        Assert.True(Program.OnUI(Function() _mainForm.Enabled))
+        Dim before As Integer = opened()
+        Program.OnUI(Sub() _mainForm.CtrlQSSNETSearch.ProcessGridClick(row))
+        Assert.True(TestRoot.WaitFor(Function() opened() = before + 1))
+    End Sub
+
+    <Fact>
     Public Sub AKeyOpensTheDocumentAtTheNamedDestinationOfItsTag()
         Dim viewerLog As String = Path.Combine(Program.Root.Path, "log", "hostapps.log")
         TELTANORClass.HelpAddRequest("open", "userguide", "apentry", "")
