@@ -49,7 +49,6 @@ Public Class ucAnnounce
                         ' match wins.
                         If (.Cells("colAnnounceHelpName").Value.ToString.Trim.ToLower = _HELPDOCS.Docs(i).MY_ID.Trim.ToLower) Then
                             rtbDocumentDescription.Text = _HELPDOCS.Docs(i).ShortDesc & " --- " & vbCrLf & vbCrLf & _HELPDOCS.Docs(i).LongDescAll
-                            _ID = .Cells("colAnnounceHelpName").Value.ToString
                             _LINK = _HELPDOCS.Docs(i).FileLocation
                             _CurrentRow = e.RowIndex
                             btnCopy.Enabled = True

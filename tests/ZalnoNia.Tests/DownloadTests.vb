@@ -7,36 +7,38 @@ Public Class DocumentDownloadTests
         Me.Program = program
     End Sub
 
+    ''' <summary>How often the viewer was started on the MTUS manual.</summary>
+    Private Function MtusOpenings() As Integer
+        Dim viewerLog As String = Path.Combine(Program.Root.Path, "log", "hostapps.log")
+        Return If(File.Exists(viewerLog), File.ReadAllLines(viewerLog).Count(Function(l) l.Contains("filefrom=mtus.pdf")), 0)
+    End Function
+
     <Fact>
     Public Sub AnOpenedDocumentIsDownloadedOnceAndAgainWhenItChanged()
-        Dim viewerLog As String = Path.Combine(Program.Root.Path, "log", "hostapps.log")
-        Dim opened As Func(Of Integer) = Function() If(File.Exists(viewerLog), File.ReadAllLines(viewerLog).Count(Function(l) l.Contains("filefrom=mtus.pdf")), 0)
         Dim local As String = Path.Combine(Program.Root.Path, "docs", "mtus.pdf")
         Dim served As String = File.ReadAllText(Path.Combine(TestRoot.Content, "mtus_manual.pdf"))
         File.Delete(local)
         Dim fetched As Integer = DocServer.Count("mtus_manual.pdf.qzip")
-        Dim before As Integer = opened()
+        Dim before As Integer = MtusOpenings()
 
         TELTANORClass.HelpAddRequest("open", "mtus", "", "")
-        Assert.True(TestRoot.WaitFor(Function() opened() = before + 1))
+        Assert.True(TestRoot.WaitFor(Function() MtusOpenings() = before + 1))
         Assert.Equal(served, File.ReadAllText(local))
         Assert.Equal(fetched + 1, DocServer.Count("mtus_manual.pdf.qzip"))
 
         TELTANORClass.HelpAddRequest("open", "mtus", "", "")
-        Assert.True(TestRoot.WaitFor(Function() opened() = before + 2))
+        Assert.True(TestRoot.WaitFor(Function() MtusOpenings() = before + 2))
         Assert.Equal(fetched + 1, DocServer.Count("mtus_manual.pdf.qzip"))
 
         File.WriteAllText(local, "changed")
         TELTANORClass.HelpAddRequest("open", "mtus", "", "")
-        Assert.True(TestRoot.WaitFor(Function() opened() = before + 3))
+        Assert.True(TestRoot.WaitFor(Function() MtusOpenings() = before + 3))
         Assert.Equal(fetched + 2, DocServer.Count("mtus_manual.pdf.qzip"))
         Assert.Equal(served, File.ReadAllText(local))
     End Sub
 
     <Fact>
     Public Sub AFailedOpenLeavesTheDocumentSearchReadyForTheNextOpen()
-        Dim viewerLog As String = Path.Combine(Program.Root.Path, "log", "hostapps.log")
-        Dim opened As Func(Of Integer) = Function() If(File.Exists(viewerLog), File.ReadAllLines(viewerLog).Count(Function(l) l.Contains("filefrom=mtus.pdf")), 0)
         Dim checksums As String = Path.Combine(Program.Root.Path, "docs", "checksums.txt")
         File.Copy(Path.Combine(TestRoot.Content, "mtus_manual.pdf"), Path.Combine(Program.Root.Path, "docs", "mtus.pdf"), True)
         Program.Request("showmain", "", "", Function() _mainForm.CtrlQSSNETSearch IsNot Nothing AndAlso _mainForm.CtrlQSSNETSearch.Visible)
@@ -49,9 +51,9 @@ Public Class DocumentDownloadTests
             File.Move(checksums & ".away", checksums)
         End Try
         Assert.True(Program.OnUI(Function() _mainForm.Enabled))
-        Dim before As Integer = opened()
+        Dim before As Integer = MtusOpenings()
         Program.OnUI(Sub() _mainForm.CtrlQSSNETSearch.ProcessGridClick(row))
-        Assert.True(TestRoot.WaitFor(Function() opened() = before + 1))
+        Assert.True(TestRoot.WaitFor(Function() MtusOpenings() = before + 1))
     End Sub
 
     <Fact>
