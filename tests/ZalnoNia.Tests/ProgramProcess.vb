@@ -4,6 +4,8 @@ Friend Class ProgramProcess
 
     Public ReadOnly Root As TestRoot
     Public ReadOnly Run As Process
+    ' the document searches the log told of when the last request was posted
+    Private _SearchesShown As Integer
 
     Public Sub New(ByVal root As TestRoot, ParamArray arguments() As String)
         Me.Root = root
@@ -34,13 +36,18 @@ Friend Class ProgramProcess
 
     ''' <summary>Posts a help request to this program's server queue, as the README shows.</summary>
     Public Sub Request(ByVal request As String)
+        _SearchesShown = SearchesShown()
         File.AppendAllText(IO.Path.Combine(Root.Path, "xds", "helprequests.txt"), request & vbLf)
     End Sub
 
     ''' <summary>Presses keys in the main window once it shows the document search.</summary>
     Public Function KeysInMainWindow(ByVal keys As String) As Boolean
-        ' the request that shows it pumps messages while it goes on, so it is given time to end
-        Return Answer("^All Documents .*TELTANOR/OASIS", keys, 2000)
+        ' the request that shows it pumps messages until the search has its program, so the keys wait for that
+        Return TestRoot.WaitFor(Function() SearchesShown() > _SearchesShown) AndAlso Answer("^All Documents .*TELTANOR/OASIS", keys, 500)
+    End Function
+
+    Private Function SearchesShown() As Integer
+        Return Root.Log.Split({"ucsearch-Showprogram"}, StringSplitOptions.None).Length - 1
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose

@@ -78,6 +78,8 @@ Public Class RunningProgram
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        ' hidden, so that the keys of the later tests go to their own program's main window
+        OnUI(Sub() _mainForm.Hide())
         Root.Dispose()
     End Sub
 End Class
