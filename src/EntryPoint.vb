@@ -87,9 +87,9 @@ Module EntryPoint
         CmdLineDictionary.Add("SID", GetTELTANORStringRes("SID"))
 
         'Register mainform and terminator
-        TELTANORClass.RegisterMainForm(CType(_mainForm, System.Windows.Forms.Form))
-        TELTANORGlobal.RegisterTerminator(CType(_mainForm, ITerminator))
-        TELTANORGlobal.RegisterXDSCallBack(CType(_XDSCB, IXDSCallBack))
+        TELTANORClass.RegisterMainForm(_mainForm)
+        TELTANORGlobal.RegisterTerminator(_mainForm)
+        TELTANORGlobal.RegisterXDSCallBack(_XDSCB)
         TELTANORGlobal.RegisterClientServerStatusCallBack(_SSCB)
 
 
@@ -173,10 +173,10 @@ Module EntryPoint
             If RunButHide = True Then
                 WriteLog("EntryPoint - loadhide - just run app no mainform")
                 _MainFormHide = True
-                Application.Run(CType(_mainForm, System.Windows.Forms.Form))
+                Application.Run(_mainForm)
             Else
                 WriteLog("EntryPoint - show mainform")
-                Application.Run(CType(_mainForm, System.Windows.Forms.Form))
+                Application.Run(_mainForm)
             End If
         Else
             WriteLog("EntryPoint - help NOT good to go - just run app no mainform")
@@ -280,9 +280,6 @@ Module EntryPoint
     End Sub
 
     Private Sub _XDSCB_DoneGettingMF(ByVal sender As Object) Handles _XDSCB.DoneGettingMF
-        Dim TotalCnt As Integer = 1
-        Dim cnt As Integer = 0
-        Dim perc As Integer = 0
         Dim _MyHLTCust As Dictionary(Of String, Object) = New Dictionary(Of String, Object)
 
         System.Windows.Forms.Application.DoEvents()
@@ -337,10 +334,6 @@ Module EntryPoint
                 ClearAllDocuments()
                 End
             End If
-
-
-            cnt += 1
-            perc = CInt((cnt / TotalCnt) * 100)
         End If
         _MasterfilesReceived = True
         WriteLog("_XDSCB_DoneGettingMF  - end")
@@ -998,7 +991,7 @@ Module EntryPoint
         Dim PartialInfo As String = ""
         Dim ProgramName As String = ""
 
-        AddStatus(1, "ProcessHelpRequest HelpRequest:" & HelpRequest.ToString)
+        AddStatus(1, "ProcessHelpRequest HelpRequest:" & HelpRequest)
 
         'Process and load help commands by walking through each half and determining what is needed
         Try
@@ -1249,13 +1242,9 @@ Module EntryPoint
                 If __HELPSURV_RAW(i).Trim.Length > 0 Then
                     'surv:QSSORACLECLOUDSURV1   ;Desc Surv 14                20160324          20160328
                     Dim SurveyName As String = __HELPSURV_RAW(i).PadRight(400).Substring(5, 30).TrimEnd
-                    ' The columns are: description 36 to 110, start 117 to 124, end 126 to 133
-                    ' (both yyyyMMdd), and the long text from 135, padded to 500 so that
-                    ' Substring(135, 300) fits.
-                    Dim SurveyDescr As String = __HELPSURV_RAW(i).PadRight(400).Substring(36, 75).TrimEnd
+                    ' The columns are: start 117 to 124 and end 126 to 133 (both yyyyMMdd).
                     Dim StartDate As String = __HELPSURV_RAW(i).PadRight(400).Substring(117, 8).TrimEnd
                     Dim EndDate As String = __HELPSURV_RAW(i).PadRight(400).Substring(126, 8).TrimEnd
-                    Dim description As String = __HELPSURV_RAW(i).PadRight(500).Substring(135, 300).TrimEnd
                     Dim datesFound As Boolean = False
                     Dim CurDate As DateTime = Now()
                     Dim sStartDate As DateTime

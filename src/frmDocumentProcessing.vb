@@ -96,7 +96,7 @@ Public Class frmDocumentProcessing
         listitems = IO.File.ReadAllLines(IO.Path.Combine(Me.FileLocalDirectory, "checksums.txt"))
 
         For Each line As String In listitems
-            Dim parts() As String = line.Split(CType("|", Char))
+            Dim parts() As String = line.Split("|"c)
             ' A checksum line is name|md5|size and needs at least three fields. The entry must
             ' equal the file name of the local copy, and its hash must match the MD5 of the saved
             ' document.
@@ -189,7 +189,7 @@ Public Class frmDocumentProcessing
                     listitems = IO.File.ReadAllLines(IO.Path.Combine(Me.FileLocalDirectory, "checksums.txt"))
 
                     For Each line As String In listitems
-                        Dim parts() As String = line.Split(CType("|", Char))
+                        Dim parts() As String = line.Split("|"c)
                         ' Only the first line whose name contains FileName is used, because the
                         ' loop exits after it.
                         If parts.GetUpperBound(0) > 1 AndAlso parts(0).ToLower.Contains(Me.FileName) Then
@@ -385,7 +385,7 @@ Public Class frmDocumentProcessing
 
         swFileLoad.Start()
         Me.Invoke(objDelegate, "", intTotalLength, 0, 0, 0, False)
-        EntryPoint.WriteLog("BackgroundWorker1_DoWork - 1 - start file:" & Me.FileRemoteFullName.ToLower.ToString)
+        EntryPoint.WriteLog("BackgroundWorker1_DoWork - 1 - start file:" & Me.FileRemoteFullName.ToLower)
         Try
             ' Only the checksum file is requested as is. Every other file is requested with
             ' ".qzip" appended.
@@ -427,9 +427,9 @@ Public Class frmDocumentProcessing
             blnFailure = True
             Try
                 If Me.FileRemoteFullName.ToLower.Contains("checksums") Then
-                    AddToHelpLogFile("HELPDISABLED Name:" & FileRemoteFullName & " MSG:" & ex.Message.ToString)
+                    AddToHelpLogFile("HELPDISABLED Name:" & FileRemoteFullName & " MSG:" & ex.Message)
                 Else
-                    AddToHelpLogFile("FILEREADERROR Name:" & FileRemoteFullName & ".qzip" & " MSG:" & ex.Message.ToString)
+                    AddToHelpLogFile("FILEREADERROR Name:" & FileRemoteFullName & ".qzip" & " MSG:" & ex.Message)
                 End If
             Catch ex2 As Exception
             End Try
@@ -445,7 +445,7 @@ Public Class frmDocumentProcessing
             Else
                 'Capture Error Here and Write It Out
                 MessageBox.Show("An error occurred while downloading file. Possible causes:" & vbCrLf &
-                                "1) Error from program:" & ex.Message.ToString & vbCrLf &
+                                "1) Error from program:" & ex.Message & vbCrLf &
                                 "2) File doesn't exist:" & vbCrLf & Me.FileRemoteFullName & ".qzip" & vbCrLf &
                                 "3) Your network blocks the URL or 'site':" & IO.Path.GetDirectoryName(Me.FileRemoteFullName) & vbCrLf &
                                 "4) Your network blocks the 'qzip' file extension" & vbCrLf &
@@ -471,7 +471,7 @@ Public Class frmDocumentProcessing
             Exit Sub
         End If
 
-        EntryPoint.WriteLog("BackgroundWorker1_DoWork - 10 - ok file:" & Me.FileRemoteFullName.ToLower.ToString)
+        EntryPoint.WriteLog("BackgroundWorker1_DoWork - 10 - ok file:" & Me.FileRemoteFullName.ToLower)
         ' ContentLength is -1 when the server sends no length. Then intTotalLength <= intTotalRead
         ' holds on every read, so progress is shown after each one.
         intTotalLength = CType(objHTTPWebResponse.ContentLength, Integer)

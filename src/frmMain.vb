@@ -279,7 +279,6 @@ tsmIncludeTechnicalDocs.Click, tsmViewVideoInfo.Click, tsmCreateKeyFile.Click, t
     ''' clicks through this handler to open panels.
     ''' </summary>
     Private Sub treeAP_NodeMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs) Handles treeAP.NodeMouseClick
-        Dim tv As TreeView = CType(sender, TreeView)
         Dim tn As TreeNode = e.Node
         DisplayStatus(Nothing)
         Dim LN As LinkNode = TryCast(tn, LinkNode)
@@ -310,11 +309,7 @@ tsmIncludeTechnicalDocs.Click, tsmViewVideoInfo.Click, tsmCreateKeyFile.Click, t
     ''' MasterFileID.
     ''' </summary>
     Private Sub HandleLinkNodeDblClick(ByVal LN As LinkNode)
-        Dim WriteString As String
         If LN IsNot Nothing Then
-            WriteString = Trim(LN.ModuleOrTaskName) + "<>" + LN.ModuleOrTaskFlag
-            Dim name = TELTANORSystem.TELTANORNetBase.TELTANORClass.UserDiName
-            Dim value = TELTANORSystem.TELTANORNetBase.TELTANORClass.UserDiNo
             If UserDiNo.Trim.Length < 1 Then
                 SetupFormCaption(Me, LN.Text, "ZalnoNia", "TELTANOR/OASIS")
             Else
@@ -421,15 +416,9 @@ tsmIncludeTechnicalDocs.Click, tsmViewVideoInfo.Click, tsmCreateKeyFile.Click, t
     ''' query. HC04 sends DOCERR; any other node sends FEEDBACK.
     ''' </summary>
     Private Sub SendFeedback(ByVal LN As LinkNode)
-        Dim VersionDate As String
-        Dim VersionName As String
-        Dim VersionNumber As String
-        VersionDate = FileDateTime(Application.ExecutablePath)
-        VersionName = My.Application.Info.AssemblyName
-        VersionNumber = My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor & "." & My.Application.Info.Version.Revision
-        Dim CODEDate As String = VersionDate
-        Dim AssemblyName As String = VersionName
-        Dim AssemblyVersionNumber As String = VersionNumber
+        Dim CODEDate As String = FileDateTime(Application.ExecutablePath)
+        Dim AssemblyName As String = My.Application.Info.AssemblyName
+        Dim AssemblyVersionNumber As String = My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor & "." & My.Application.Info.Version.Revision
 
 
         ' Mid is 1-based. Characters 1–8 and 11–17 are right-trimmed, 30–49 are kept as they are,
@@ -1114,24 +1103,17 @@ tsbClearSelection.EnabledChanged, tsbGridOutput.EnabledChanged
 
         If _LinkNodes Is Nothing Then Exit Sub
         Dim MYGLOBALSECUTIRY As String
-        Dim Counter As Integer
         MYGLOBALSECUTIRY = Trim(__GlobalSecurityFlag)
         If String.IsNullOrEmpty(MYGLOBALSECUTIRY) Then
             MYGLOBALSECUTIRY = "R"
         End If
 
 
-        Dim NumPrograms As Integer = _LinkNodes.Length
-
         Dim GotUsersec As Boolean = True
         ' Only the first five characters of the reply are compared.
         If Mid(GetUserSecurity, 1, 5) = "XYZZY" Then GotUsersec = False
         SecurityRequestForModule("QSYSTEM", "ZalnoNia")
         For Each LN As LinkNode In _LinkNodes
-            Counter = Counter + 1
-            If Trim(LN.ModuleOrTaskFlag) <> "" Then
-                Dim SecurityMessage As String = "Getting Module Security via XDS for " & Trim(LN.ModuleOrTaskName)
-            End If
             If GotUsersec = True Then
                 SetLinkNodeSecFlag(LN)
             Else
@@ -1155,7 +1137,6 @@ tsbClearSelection.EnabledChanged, tsbGridOutput.EnabledChanged
         Dim FlagCallName As String
         Dim ModuleSecurity As String
         Dim TaskSecurity As String
-        Dim FinalSecurity As String
         FlagDirection = Trim(LN.ModuleOrTaskFlag)
         If FlagDirection = "" Then Exit Sub 'comment lines do not require security
         FlagCallName = Trim(LN.ModuleOrTaskName)
@@ -2204,7 +2185,6 @@ tsbClearSelection.EnabledChanged, tsbGridOutput.EnabledChanged
     ''' deleted first and rewritten with one key^description line per favourite.
     ''' </summary>
     Friend Sub RebuildDocFavorites()
-        Dim cm As New ContextMenu
         Dim newmenuitem As New ToolStripMenuItem
 
         Try

@@ -214,19 +214,18 @@ Public Class ucAnnounce
 
         Try
             Dim ds = ReturnDataSetofFilteredDocs("", grdAnnounce)
-            Dim tmpSECGRID As TELTANORSystem.GUI.Controls.TELTANORGridNET = grdAnnounce
-            tmpSECGRID.ClearGrid()
-            tmpSECGRID.Visible = False
+            grdAnnounce.ClearGrid()
+            grdAnnounce.Visible = False
 
             Try
-                tmpSECGRID.DataSource = ds
-                tmpSECGRID.DataMember = "FilteredDocs"
+                grdAnnounce.DataSource = ds
+                grdAnnounce.DataMember = "FilteredDocs"
             Catch ex As Exception
 
             End Try
 
             If __HELPSURV_RAW(0) = vbNullString Then
-                tmpSECGRID.Visible = True
+                grdAnnounce.Visible = True
                 Me.Enabled = True
                 Exit Sub
             End If
@@ -237,10 +236,8 @@ Public Class ucAnnounce
                 ProcessGridClick(0)
             End If
 
-            tmpSECGRID.Visible = True
+            grdAnnounce.Visible = True
             Me.Enabled = True
-
-            tmpSECGRID = Nothing
         Catch ex As Exception
             ' The grid and the control are given back even when the rebinding failed.
             grdAnnounce.Visible = True

@@ -300,7 +300,6 @@ Public Class ucKeys
                                         ' the "HSD" check.
                                         If (_mainForm.tsmIncludeTechnicalDocs.Checked Or .Docs(iHelpDocs).FileAudienceType.Contains("0") Or .Docs(iHelpDocs).FileAudienceType.Contains("1")) And CheckUsersec("HSD", .Docs(iHelpDocs).Security_ID) Then
                                             If (Not (__NO_DOWNLOADS)) Or (__NO_DOWNLOADS = True And DocumentLoaded(.Docs(iHelpDocs).MY_ID & System.IO.Path.GetExtension(.Docs(iHelpDocs).FileLocation)) = "Yes") Then
-                                                Dim strReplaceItem As String = .Docs(iHelpDocs).ShortDesc & .Docs(iHelpDocs).LongDescAll
                                                 dtrNew = dtbl.NewRow
                                                 dtrNew("dcolKeyHelpName") = .Docs(iHelpDocs).MY_ID
 
@@ -428,8 +427,8 @@ Public Class ucKeys
         ' typing.
         If _txtfieldhasfocus Then
             _txtfieldhasfocus = False
-            If (txtHelpInfoFrom.Text.ToString.Length > 0) Then
-                Me.txtHelpInfoFrom.SelectionStart = txtHelpInfoFrom.Text.ToString.Length
+            If (txtHelpInfoFrom.Text.Length > 0) Then
+                Me.txtHelpInfoFrom.SelectionStart = txtHelpInfoFrom.Text.Length
                 Me.txtHelpInfoFrom.Focus()
             End If
             Me.txtHelpInfoFrom.Focus()

@@ -40,8 +40,6 @@ Public Class ucSearch
     ''' by SetupHelpDocsGrid.
     ''' </summary>
     Friend Sub PerformSearch()
-        Dim NewQuery As String
-
         grdSearchResults.FileSaveLocation = TELTANORGlobal.TELTANORPathDataQCCUser & "\temp\"
         'Do Validation on search criteria before executing
         DisplayStatusInMainForm("Validating search parameters ...")
@@ -191,7 +189,6 @@ Public Class ucSearch
     ''' security, download and program filters. The grid supplies only the column layout.
     ''' </summary>
     Public Function ReturnDataSetofFilteredDocs(SearchText As String, ByVal grid As TELTANORGridNET) As DataSet
-        Dim ds As DataSet
         Dim dr As DataRow
         Dim dc As DataColumn
         Dim dt As DataTable
@@ -261,10 +258,8 @@ Public Class ucSearch
                     Next
                 Next
             End If
-            ' for following constructor
             Dim userDocSecurityLevel As String
 
-            Dim HelpDoc As New clsDocument
             For i = 0 To _HELPDOCS.Count - 1
                 Try
                     If _HELPDOCS.MatchLineType(_HELPDOCS.Docs(i).Line_Type, clsDocumentProcessing.DocLineType.docprocDocuments) Then
@@ -281,7 +276,6 @@ Public Class ucSearch
                             Or (DocumentLoaded(_HELPDOCS.Docs(i).MY_ID & Path.GetExtension(_HELPDOCS.Docs(i).FileLocation)) = "Yes" And __NO_DOWNLOADS)) Then
                             'Date check on documents if no date then default will show no attachement date.
                             Dim dt1 As Date
-                            Dim dateFound As String
                             Dim matchDoc As Boolean = True
                             'at this point if we dont have a string of programIDs to check and match - include this list is from above
                             'If we do have a list of programs to match - check to see if document id appears anywhere in the string
@@ -371,7 +365,6 @@ Public Class ucSearch
         Dim ProgramListhelp As String
         Dim idxProgramsIDs As Integer
         Dim idxProgramListIDs As Integer
-        Dim line As String
 
         If ProcessingClearSearch Then
             Exit Sub
@@ -510,8 +503,8 @@ Public Class ucSearch
         ' existing text.
         If _txtfieldhasfocus Then
             _txtfieldhasfocus = False ' Set state after I set the focus (To avoid an undo of the focus removal from online check routine
-            If txtHelpInfoFrom.Text.ToString.Length > 0 Then
-                txtHelpInfoFrom.SelectionStart = txtHelpInfoFrom.Text.ToString.Length
+            If txtHelpInfoFrom.Text.Length > 0 Then
+                txtHelpInfoFrom.SelectionStart = txtHelpInfoFrom.Text.Length
                 txtHelpInfoFrom.Focus()
             End If
             txtHelpInfoFrom.Focus()
@@ -520,7 +513,6 @@ Public Class ucSearch
 
     Public Sub ShowFavoriteDoc(docname As String)
         'use simply to display favorite document
-        Dim row As Integer = 0
         For idx = 0 To grdSearchResults.RowCount - 1
             ' This opens the first row whose description matches, and does nothing if the document
             ' is not in the current filtered grid.

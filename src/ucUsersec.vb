@@ -267,7 +267,6 @@ BACK2:
                 ' names used below must stay equal to the designer's DataPropertyName settings for
                 ' the binding to fill the columns.
                 column.ColumnName = grid.Columns(idx).DataPropertyName
-                Dim newcolumnname As String = grid.Columns(idx).DataPropertyName
                 column.DataType = System.Type.GetType("System.String")
 
                 ' Add the column to the table
@@ -707,8 +706,8 @@ BACK2:
         If _txtfieldhasfocus Then
             _txtfieldhasfocus = False
 
-            If txtUsersecSearch.Text.ToString.Length > 0 Then
-                txtUsersecSearch.SelectionStart = txtUsersecSearch.Text.ToString.Length
+            If txtUsersecSearch.Text.Length > 0 Then
+                txtUsersecSearch.SelectionStart = txtUsersecSearch.Text.Length
                 txtUsersecSearch.Focus()
 
             End If

@@ -664,8 +664,8 @@ Public Class ucVideo
 
             ' The caret is moved to the end of the text so typing continues where the user left
             ' off.
-            If txtVideoSearch.Text.ToString.Length > 0 Then
-                txtVideoSearch.SelectionStart = txtVideoSearch.Text.ToString.Length
+            If txtVideoSearch.Text.Length > 0 Then
+                txtVideoSearch.SelectionStart = txtVideoSearch.Text.Length
                 txtVideoSearch.Focus()
             End If
 
