@@ -888,17 +888,15 @@ Module EntryPoint
 
     Private Sub _TimerHelpRequest_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles _TimerHelpRequest.Tick
 
-        'Ever40 is used to create a timer that occurs every 40 seconds
-        '1000 should be every 40 seconds
-        Static Ever40 As Integer = 0
+        Static TickCount As Integer = 0
 
         Dim HelpRequest As String
 
-        Ever40 += 1
-        ' Ever40 counts every tick, including ticks that return early because of InProgress. After
+        TickCount += 1
+        ' TickCount counts every tick, including ticks that return early because of InProgress. After
         ' the first five ticks, the favorites check runs on every tick. Resetting to 6 keeps the
         ' counter above 5 and stops it from growing without limit.
-        If Ever40 > 3000 Then Ever40 = 6
+        If TickCount > 3000 Then TickCount = 6
         Static InProgress As Boolean = False
         ' ProcessHelpRequest pumps messages (DoEvents in ShowMainWindow), so this timer can fire
         ' again in the middle of a request. The static flag makes those nested ticks return at
@@ -908,16 +906,16 @@ Module EntryPoint
 
         'Look for the Favorites Archive and if found load it up do the 60 count to limit the 
         '   different individuals asking for the same file all the time
-        If Ever40 > 5 Then
+        If TickCount > 5 Then
             If File.Exists(TELTANORPathDataRoot & "\Docs\" & "favoritesIn.txt") Then
                 Dim mystring() As String = File.ReadAllLines(TELTANORPathDataRoot & "\Docs\" & "favoritesIn.txt")
                 For Each line As String In mystring
                     ' Each line is name^value, since Chr(94) is "^". A line without it is skipped.
                     ' The first value seen for a name is kept, and the file is deleted so that its
                     ' contents are merged only once.
-                    Dim aray As String() = line.Split(Chr(94))
-                    If aray.Length > 1 AndAlso aray(0).Trim.Length > 0 AndAlso aray(1).Trim.Length > 0 Then
-                        If _FavoriteDocsList.ContainsKey(aray(0)) = False Then _FavoriteDocsList.Add(aray(0), aray(1))
+                    Dim parts As String() = line.Split(Chr(94))
+                    If parts.Length > 1 AndAlso parts(0).Trim.Length > 0 AndAlso parts(1).Trim.Length > 0 Then
+                        If _FavoriteDocsList.ContainsKey(parts(0)) = False Then _FavoriteDocsList.Add(parts(0), parts(1))
                     End If
                 Next
                 File.Delete(TELTANORPathDataRoot & "\Docs\" & "favoritesIn.txt")

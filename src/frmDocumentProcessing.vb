@@ -205,13 +205,13 @@ Public Class frmDocumentProcessing
                                     Exit Try
                                 End If
                                 Dim bytes As Byte() = New Byte() {}
-                                Dim fs4090 As New IO.FileStream(IO.Path.Combine(Me.FileLocalDirectory, parts(0)) & ".qzip", IO.FileMode.Open, IO.FileAccess.Read)
-                                Dim br404 As New IO.BinaryReader(fs4090)
+                                Dim fs As New IO.FileStream(IO.Path.Combine(Me.FileLocalDirectory, parts(0)) & ".qzip", IO.FileMode.Open, IO.FileAccess.Read)
+                                Dim br As New IO.BinaryReader(fs)
                                 ' Reads the whole archive into memory. A file longer than
                                 ' Integer.MaxValue overflows here, and the Catch below skips it.
-                                bytes = br404.ReadBytes(CType(fs4090.Length, Integer))
-                                br404.Close()
-                                fs4090.Close()
+                                bytes = br.ReadBytes(CType(fs.Length, Integer))
+                                br.Close()
+                                fs.Close()
 
                                 pbDownloadProgress.Value = 35
                                 Application.DoEvents()
@@ -229,17 +229,17 @@ Public Class frmDocumentProcessing
                                 ' unchanged. Documents are saved as their ID plus the original
                                 ' extension, e.g. "guide.pdf" with MY_ID "abc" becomes "abc.pdf".
                                 If Me.FileName.Contains("helpptag") Or Me.FileName.Contains("helpqss") Or Me.FileName.Contains("helpmd") Or Me.FileName.Contains("helpdate") Then
-                                    fs4090 = New IO.FileStream(IO.Path.Combine(Me.FileLocalDirectory, GetDocID(parts(0))), IO.FileMode.Create, IO.FileAccess.Write)
+                                    fs = New IO.FileStream(IO.Path.Combine(Me.FileLocalDirectory, GetDocID(parts(0))), IO.FileMode.Create, IO.FileAccess.Write)
                                 Else
-                                    fs4090 = New IO.FileStream(IO.Path.Combine(Me.FileLocalDirectory, GetDocID(parts(0)) & IO.Path.GetExtension(parts(0))), IO.FileMode.Create, IO.FileAccess.Write)
+                                    fs = New IO.FileStream(IO.Path.Combine(Me.FileLocalDirectory, GetDocID(parts(0)) & IO.Path.GetExtension(parts(0))), IO.FileMode.Create, IO.FileAccess.Write)
                                 End If
 
 
-                                Dim bw404 As New IO.BinaryWriter(fs4090)
-                                bw404.Write(bytes)
-                                bw404.Close()
-                                fs4090.Close()
-                                fs4090 = Nothing
+                                Dim bw As New IO.BinaryWriter(fs)
+                                bw.Write(bytes)
+                                bw.Close()
+                                fs.Close()
+                                fs = Nothing
                                 ' The archive is deleted only after the write succeeds. On any
                                 ' earlier failure it stays on disk.
                                 IO.File.Delete(IO.Path.Combine(Me.FileLocalDirectory, parts(0)) & ".qzip")

@@ -593,7 +593,7 @@ BACK2:
 
         Try
 
-            Dim mddt As DataSet = ReturnDataSetofFilteredDocs(txtUsersecSearch.Text, dgvUserSec)
+            Dim dset As DataSet = ReturnDataSetofFilteredDocs(txtUsersecSearch.Text, dgvUserSec)
 
             ' First clear the old selected grid if data is dynamic.
 
@@ -611,7 +611,7 @@ BACK2:
                 ' The grid is hidden while DataSource and DataMember change, then shown again.
                 .Visible = False
                 Try
-                    .DataSource = mddt
+                    .DataSource = dset
                     .DataMember = "FilteredDocs"
                 Catch ex As Exception
 

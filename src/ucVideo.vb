@@ -832,15 +832,15 @@ Public Class ucVideo
         End If
     End Sub
     Private Sub OpenVideoIndex(ByVal Sender As Object, ByVal e As EventArgs)
-        Dim RvRxRi As System.Windows.Forms.MenuItem
+        Dim miSender As System.Windows.Forms.MenuItem
         Dim RowIdx As String()
 
-        RvRxRi = Sender
+        miSender = Sender
 
         ' This test depends on the "View Video Start" wording of the label built in the mouse-up
         ' handler. If that label is renamed, these clicks do nothing.
-        If RvRxRi.Text.ToLower.Contains(("View Video Start").ToLower) Then
-            RowIdx = Split(RvRxRi.Tag, ":")
+        If miSender.Text.ToLower.Contains(("View Video Start").ToLower) Then
+            RowIdx = Split(miSender.Tag, ":")
             If RowIdx.GetUpperBound(0) > 0 Then
                 ' Both parts must be numbers from 0 to 9999 before they are used as the grid row
                 ' and document index.
@@ -898,14 +898,14 @@ Public Class ucVideo
                                 Case Else : TypeOfDoc = _HELPDOCS.Docs(i).TheType
                             End Select
 
-                            Dim KeyondDoc As String = ""
+                            Dim KeyWordsOfDoc As String = ""
                             If _HELPDOCS.Docs(i).KeyWordsAll.Trim.Length > 0 Then
-                                KeyondDoc = "Key Words:" & _HELPDOCS.Docs(i).KeyWordsAll
+                                KeyWordsOfDoc = "Key Words:" & _HELPDOCS.Docs(i).KeyWordsAll
                             End If
 
                             ' The date is the row's, read from UpdateDate when the grid rows were
                             ' built, or the fixed date that stands for a short or unparseable one.
-                            MsgBox("Type: " & TypeOfDoc & "    Update Date: " & CStr(grdVideoSearchResults.Rows(grdVideoSearchResults.CurrentRow.Index).Cells("colVideoUpdateDate").Value) & "    ID: " & _HELPDOCS.Docs(i).MY_ID & vbCrLf & vbCrLf & _HELPDOCS.Docs(i).ShortDesc & vbCrLf & vbCrLf & _HELPDOCS.Docs(i).LongDescAll & vbCrLf & vbCrLf & KeyondDoc, vbInformation + vbOKOnly, "Video Information")
+                            MsgBox("Type: " & TypeOfDoc & "    Update Date: " & CStr(grdVideoSearchResults.Rows(grdVideoSearchResults.CurrentRow.Index).Cells("colVideoUpdateDate").Value) & "    ID: " & _HELPDOCS.Docs(i).MY_ID & vbCrLf & vbCrLf & _HELPDOCS.Docs(i).ShortDesc & vbCrLf & vbCrLf & _HELPDOCS.Docs(i).LongDescAll & vbCrLf & vbCrLf & KeyWordsOfDoc, vbInformation + vbOKOnly, "Video Information")
                             Exit Sub
                         End If
                     End If
