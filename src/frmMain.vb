@@ -985,10 +985,10 @@ tsmIncludeTechnicalDocs.Click, tsmViewVideoInfo.Click, tsmCreateKeyFile.Click, t
     End Sub
 
     Private Sub HideQSSNETKeySearchControl()
-        If CtrlQSSNETKeySearch IsNot Nothing Then
+        If CtrlKeySearch IsNot Nothing Then
             SplitContainer2.Panel2Collapsed = False
-            CtrlQSSNETKeySearch.Visible = False
-            CtrlQSSNETKeySearch.SendToBack()
+            CtrlKeySearch.Visible = False
+            CtrlKeySearch.SendToBack()
         End If
     End Sub
 
@@ -1009,10 +1009,10 @@ tsmIncludeTechnicalDocs.Click, tsmViewVideoInfo.Click, tsmCreateKeyFile.Click, t
     End Sub
 
     Private Sub HideQSSNETSearchControl()
-        If CtrlQSSNETSearch IsNot Nothing Then
+        If CtrlhelpSearch IsNot Nothing Then
             SplitContainer2.Panel2Collapsed = False
-            CtrlQSSNETSearch.Visible = False
-            CtrlQSSNETSearch.SendToBack()
+            CtrlhelpSearch.Visible = False
+            CtrlhelpSearch.SendToBack()
         End If
     End Sub
 
@@ -1102,10 +1102,10 @@ tsbClearSelection.EnabledChanged, tsbGridOutput.EnabledChanged
     Private Sub EnforceGlobalSecurity()
 
         If _LinkNodes Is Nothing Then Exit Sub
-        Dim MYGLOBALSECUTIRY As String
-        MYGLOBALSECUTIRY = Trim(__GlobalSecurityFlag)
-        If String.IsNullOrEmpty(MYGLOBALSECUTIRY) Then
-            MYGLOBALSECUTIRY = "R"
+        Dim MYGLOBALSECURITY As String
+        MYGLOBALSECURITY = Trim(__GlobalSecurityFlag)
+        If String.IsNullOrEmpty(MYGLOBALSECURITY) Then
+            MYGLOBALSECURITY = "R"
         End If
 
 
@@ -1120,7 +1120,7 @@ tsbClearSelection.EnabledChanged, tsbGridOutput.EnabledChanged
                 LN.SecurityFlag = "W"
             End If
             If LN.SecurityFlag IsNot Nothing AndAlso LN.SecurityFlag = "W" Then
-                If MYGLOBALSECUTIRY IsNot Nothing AndAlso MYGLOBALSECUTIRY <> "W" Then LN.SecurityFlag = "R"
+                If MYGLOBALSECURITY IsNot Nothing AndAlso MYGLOBALSECURITY <> "W" Then LN.SecurityFlag = "R"
             End If
         Next
 
@@ -1462,8 +1462,8 @@ tsbClearSelection.EnabledChanged, tsbGridOutput.EnabledChanged
                 ' This menu item does not check itself, so the state is flipped here and the
                 ' visible document grids are rebuilt.
                 tsmIncludeTechnicalDocs.Checked = Not tsmIncludeTechnicalDocs.Checked
-                If CtrlQSSNETSearch IsNot Nothing AndAlso CtrlQSSNETSearch.Visible Then
-                    CtrlQSSNETSearch.SetupHelpDocsGrid()
+                If CtrlhelpSearch IsNot Nothing AndAlso CtrlhelpSearch.Visible Then
+                    CtrlhelpSearch.SetupHelpDocsGrid()
                 End If
 
                 If CtrlKeySearch IsNot Nothing AndAlso CtrlKeySearch.Visible Then
@@ -1486,8 +1486,8 @@ tsbClearSelection.EnabledChanged, tsbGridOutput.EnabledChanged
                 ' One failure, such as a grid with no current row, skips the remaining checks in
                 ' this Try. The key search has its own Try, so it is still tried.
                 Try
-                    If CtrlQSSNETSearch IsNot Nothing AndAlso CtrlQSSNETSearch.Visible Then
-                        CtrlQSSNETSearch.ProcessGridClick(CtrlQSSNETSearch.grdSearchResults.CurrentRow.Index)
+                    If CtrlhelpSearch IsNot Nothing AndAlso CtrlhelpSearch.Visible Then
+                        CtrlhelpSearch.ProcessGridClick(CtrlhelpSearch.grdSearchResults.CurrentRow.Index)
                     End If
                     If CtrlVideoSearch IsNot Nothing AndAlso CtrlVideoSearch.Visible Then
                         CtrlVideoSearch.ProcessGridClick(CtrlVideoSearch.grdVideoSearchResults.CurrentRow.Index)
@@ -1521,8 +1521,8 @@ tsbClearSelection.EnabledChanged, tsbGridOutput.EnabledChanged
             End If
 
             If WantedMenuItemName.Contains("GridOutput") Then
-                If CtrlQSSNETSearch IsNot Nothing AndAlso CtrlQSSNETSearch.Visible Then
-                    CtrlQSSNETSearch.grdSearchResults.OutputGrid()
+                If CtrlhelpSearch IsNot Nothing AndAlso CtrlhelpSearch.Visible Then
+                    CtrlhelpSearch.grdSearchResults.OutputGrid()
                 End If
                 If CtrlKeySearch IsNot Nothing AndAlso CtrlKeySearch.Visible Then
                     CtrlKeySearch.grdKeySearchResults.OutputGrid()
@@ -1553,8 +1553,8 @@ tsbClearSelection.EnabledChanged, tsbGridOutput.EnabledChanged
                 Exit Sub
             End If
             If WantedMenuItemName.Contains("ClearSelection") Then
-                If CtrlQSSNETSearch IsNot Nothing AndAlso CtrlQSSNETSearch.Visible Then
-                    CtrlQSSNETSearch.ClearSearch()
+                If CtrlhelpSearch IsNot Nothing AndAlso CtrlhelpSearch.Visible Then
+                    CtrlhelpSearch.ClearSearch()
                     ' Technical documents are unticked only when the document search is the
                     ' visible panel.
                     tsmIncludeTechnicalDocs.Checked = False
@@ -1910,26 +1910,6 @@ tsbClearSelection.EnabledChanged, tsbGridOutput.EnabledChanged
         End Try
 
     End Sub
-
-#Region "Properties"
-    Public Property CtrlQSSNETSearch As ucSearch
-        Get
-            Return _ctrlucSearch
-        End Get
-        Private Set
-            _ctrlucSearch = Value
-        End Set
-    End Property
-
-    Public Property CtrlQSSNETKeySearch As ucKeys
-        Get
-            Return _ctrlucKeySearch
-        End Get
-        Private Set
-            _ctrlucKeySearch = Value
-        End Set
-    End Property
-#End Region 'Properties
 
     Public Sub TerminateApplication(ByVal sender As Object, ByVal reason As String) Implements ITerminator.TerminateApplication
         ' Environment.Exit ends the process without raising FormClosing, so window size, position

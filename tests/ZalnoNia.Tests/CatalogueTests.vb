@@ -9,17 +9,17 @@ Public Class CatalogueTests
 
     <Fact>
     Public Sub DocumentSearchListsWhatTheRulesAndTheAccessLevelAllow()
-        Program.Request("showmain", "", "", Function() _mainForm.CtrlQSSNETSearch IsNot Nothing AndAlso _mainForm.CtrlQSSNETSearch.Visible)
-        TestRoot.WaitFor(Function() Program.Column(Function() _mainForm.CtrlQSSNETSearch.grdSearchResults, "colHelpName").Count > 0)
-        Dim names = Program.Column(Function() _mainForm.CtrlQSSNETSearch.grdSearchResults, "colHelpName")
-        Dim access = Program.Column(Function() _mainForm.CtrlQSSNETSearch.grdSearchResults, "colHelpAccess")
+        Program.Request("showmain", "", "", Function() _mainForm.CtrlhelpSearch IsNot Nothing AndAlso _mainForm.CtrlhelpSearch.Visible)
+        TestRoot.WaitFor(Function() Program.Column(Function() _mainForm.CtrlhelpSearch.grdSearchResults, "colHelpName").Count > 0)
+        Dim names = Program.Column(Function() _mainForm.CtrlhelpSearch.grdSearchResults, "colHelpName")
+        Dim access = Program.Column(Function() _mainForm.CtrlhelpSearch.grdSearchResults, "colHelpAccess")
         ' payroll is hidden by the HSD rule, techref is technical
         Assert.Equal({"admin", "mtus", "userguide"}, names.OrderBy(Function(n) n))
         ' admin needs level 7, above the catalogue's access level 5
         Assert.Equal("No", access(names.IndexOf("admin")))
         Assert.Equal("Yes", access(names.IndexOf("userguide")))
         ' only programs linked to a document are offered
-        Assert.Equal({"Accounts Payable", "General Ledger"}, Program.OnUI(Function() _mainForm.CtrlQSSNETSearch.lstSearchPrograms.Items.Cast(Of String).OrderBy(Function(p) p).ToArray))
+        Assert.Equal({"Accounts Payable", "General Ledger"}, Program.OnUI(Function() _mainForm.CtrlhelpSearch.lstSearchPrograms.Items.Cast(Of String).OrderBy(Function(p) p).ToArray))
     End Sub
 
     <Fact>

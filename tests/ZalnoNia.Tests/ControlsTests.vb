@@ -8,11 +8,11 @@ Public Class ControlsTests
     End Sub
 
     Private Sub ShowDocuments()
-        Program.Request("showmain", "", "", Function() _mainForm.CtrlQSSNETSearch IsNot Nothing AndAlso _mainForm.CtrlQSSNETSearch.Visible)
+        Program.Request("showmain", "", "", Function() _mainForm.CtrlhelpSearch IsNot Nothing AndAlso _mainForm.CtrlhelpSearch.Visible)
     End Sub
 
     Private Function DocumentRows() As List(Of String)
-        Return Program.Column(Function() _mainForm.CtrlQSSNETSearch.grdSearchResults, "colHelpName")
+        Return Program.Column(Function() _mainForm.CtrlhelpSearch.grdSearchResults, "colHelpName")
     End Function
 
     Private Sub ShowVideoColumns(visible As Boolean)
@@ -64,11 +64,11 @@ Public Class ControlsTests
     Public Sub ClearSelectionShowsAllDocumentsAgain()
         ShowDocuments()
         Dim all As Integer = DocumentRows.Count
-        Program.OnUI(Sub() _mainForm.CtrlQSSNETSearch.txtHelpInfoFrom.Text = "manual")
+        Program.OnUI(Sub() _mainForm.CtrlhelpSearch.txtHelpInfoFrom.Text = "manual")
         Assert.True(TestRoot.WaitFor(Function() DocumentRows.Count = 2), String.Join(" ", DocumentRows))
         Program.Click(Function() _mainForm.tsbClearSelection)
         Assert.True(TestRoot.WaitFor(Function() DocumentRows.Count = all))
-        Assert.Equal("", Program.OnUI(Function() _mainForm.CtrlQSSNETSearch.txtHelpInfoFrom.Text))
+        Assert.Equal("", Program.OnUI(Function() _mainForm.CtrlhelpSearch.txtHelpInfoFrom.Text))
     End Sub
 
     <Fact>
@@ -79,7 +79,7 @@ Public Class ControlsTests
         Dim out As String = Path.Combine(Program.Root.Path, "docs", "favoritesOut.txt")
         Assert.True(TestRoot.WaitFor(Function() File.Exists(out) AndAlso File.ReadAllLines(out).Contains("userguide^User Guide for the whole suite")))
         ShowDocuments()
-        Assert.Equal(Color.LightGreen, Program.OnUI(Function() _mainForm.CtrlQSSNETSearch.grdSearchResults.Rows(DocumentRows.IndexOf("userguide")).DefaultCellStyle.BackColor))
+        Assert.Equal(Color.LightGreen, Program.OnUI(Function() _mainForm.CtrlhelpSearch.grdSearchResults.Rows(DocumentRows.IndexOf("userguide")).DefaultCellStyle.BackColor))
     End Sub
 
     <Fact>

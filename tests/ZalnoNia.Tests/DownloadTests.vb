@@ -41,18 +41,18 @@ Public Class DocumentDownloadTests
     Public Sub AFailedOpenLeavesTheDocumentSearchReadyForTheNextOpen()
         Dim checksums As String = Path.Combine(Program.Root.Path, "docs", "checksums.txt")
         File.Copy(Path.Combine(TestRoot.Content, "mtus_manual.pdf"), Path.Combine(Program.Root.Path, "docs", "mtus.pdf"), True)
-        Program.Request("showmain", "", "", Function() _mainForm.CtrlQSSNETSearch IsNot Nothing AndAlso _mainForm.CtrlQSSNETSearch.Visible)
-        Dim row As Integer = Program.Column(Function() _mainForm.CtrlQSSNETSearch.grdSearchResults, "colHelpName").IndexOf("mtus")
+        Program.Request("showmain", "", "", Function() _mainForm.CtrlhelpSearch IsNot Nothing AndAlso _mainForm.CtrlhelpSearch.Visible)
+        Dim row As Integer = Program.Column(Function() _mainForm.CtrlhelpSearch.grdSearchResults, "colHelpName").IndexOf("mtus")
         ' without the checksum list the local copy cannot be checked, and the open fails
         File.Move(checksums, checksums & ".away")
         Try
-            Program.OnUI(Sub() _mainForm.CtrlQSSNETSearch.ProcessGridClick(row))
+            Program.OnUI(Sub() _mainForm.CtrlhelpSearch.ProcessGridClick(row))
         Finally
             File.Move(checksums & ".away", checksums)
         End Try
         Assert.True(Program.OnUI(Function() _mainForm.Enabled))
         Dim before As Integer = MtusOpenings()
-        Program.OnUI(Sub() _mainForm.CtrlQSSNETSearch.ProcessGridClick(row))
+        Program.OnUI(Sub() _mainForm.CtrlhelpSearch.ProcessGridClick(row))
         Assert.True(TestRoot.WaitFor(Function() MtusOpenings() = before + 1))
     End Sub
 

@@ -110,8 +110,8 @@ Public Class ViewerTests
 
     <Fact>
     Public Sub TheToolbarOpenButtonOpensTheSelectedDocument()
-        Program.Request("showmain", "", "", Function() _mainForm.CtrlQSSNETSearch IsNot Nothing AndAlso _mainForm.CtrlQSSNETSearch.Visible)
-        Dim selected As String = Program.OnUI(Function() _mainForm.CtrlQSSNETSearch.grdSearchResults.CurrentRow.Cells("colHelpName").Value.ToString.Trim)
+        Program.Request("showmain", "", "", Function() _mainForm.CtrlhelpSearch IsNot Nothing AndAlso _mainForm.CtrlhelpSearch.Visible)
+        Dim selected As String = Program.OnUI(Function() _mainForm.CtrlhelpSearch.grdSearchResults.CurrentRow.Cells("colHelpName").Value.ToString.Trim)
         Dim before As Integer = HostLog.Length
         Program.Click(Function() _mainForm.tsbOpenDocument)
         AssertStarted(Function(l) Array.IndexOf(HostLog, l) >= before AndAlso l.Contains(";filefrom=" & selected & ".pdf;"))
